@@ -1,0 +1,18 @@
+namespace TestCoreDrawer.AutoCAD.Enums
+{
+    /// <summary>
+    /// Implicit values follow declaration order, with acByBlock at 0 and acByLayer at 8.
+    /// </summary>
+    public enum AcColor
+    {
+        acByBlock,
+        acRed,
+        acYellow,
+        acGreen,
+        acCyan,
+        acBlue,
+        acMagenta,
+        acWhite,
+        acByLayer
+    }
+}

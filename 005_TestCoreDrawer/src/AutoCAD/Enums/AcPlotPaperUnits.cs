@@ -1,0 +1,12 @@
+namespace TestCoreDrawer.AutoCAD.Enums
+{
+    /// <summary>
+    /// Implicit values 0 to 2 in declaration order.
+    /// </summary>
+    public enum AcPlotPaperUnits
+    {
+        acInches,
+        acMilimeters,
+        acPixels
+    }
+}

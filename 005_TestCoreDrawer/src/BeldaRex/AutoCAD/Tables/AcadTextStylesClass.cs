@@ -1,0 +1,15 @@
+using BeldaRex.AutoCAD.AbstractClasses;
+
+namespace BeldaRex.AutoCAD.Tables
+{
+    /// <summary>
+    /// Collection of text styles whose items are typed as AcadTextStyleClass.
+    /// </summary>
+    public class AcadTextStylesClass : AbstractAcadObjectsClass<AcadTextStyleClass>
+    {
+        public AcadTextStylesClass(object acadRef)
+        {
+            acadLinkBase = acadRef;
+        }
+    }
+}
