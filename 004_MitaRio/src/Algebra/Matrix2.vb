@@ -232,35 +232,36 @@ Public NotInheritable Class Matrix2
     Public Shared Function GaussSimple(ByVal A As Double()()) As Double()()
         Dim dims() As Integer = Size(A)
         Dim m As Integer = dims(0)
-        Dim n As Integer = dims(1)
-        Dim C()() As Double = GetMatrix_m_by_n(n, n, 0)
-        Dim X()() As Double = GetMatrix_m_by_n(n, 1, 0)
+        ' A is the augmented m x (m + 1) system: n is the last unknown and column n + 1 the right-hand side.
+        Dim n As Integer = dims(1) - 2
+        Dim C()() As Double = Transpose(New Double()() {GetArray_Col(A, n + 1)})
+        Dim X()() As Double = Transpose(New Double()() {GetArray_n(n + 1, 0)})
         Dim m_ik As Double
         Dim suma As Double
         ' When this element is zero, the method writes a message, waits for a console line and
         ' returns the all-zero X.
-        If A(1)(1) = 0 Then
+        If A(0)(0) = 0 Then
             Console.WriteLine(vbLf & "*El elemento pivote a(1,1), no se puede continuar = 0:*" & vbLf)
             Console.ReadLine()
         Else
-            For i As Integer = 1 To n - 1
+            For i As Integer = 0 To n - 1
                 For k As Integer = i + 1 To n
                     m_ik = (A(k)(i) / A(i)(i))
                     For j As Integer = i + 1 To n
                         ' This overwrites the caller's rows of A in place.
                         A(k)(j) = A(k)(j) - m_ik * A(i)(j)
                     Next
-                    C(k)(1) = C(k)(1) - m_ik * C(i)(1)
+                    C(k)(0) = C(k)(0) - m_ik * C(i)(0)
                 Next
             Next
 
-            X(n)(1) = C(n)(1) / A(n)(n)
+            X(n)(0) = C(n)(0) / A(n)(n)
             For i As Integer = n - 1 To 0 Step -1
                 suma = 0
                 For j As Integer = i + 1 To n
-                    suma = suma + A(i)(j) * X(j)(1)
+                    suma = suma + A(i)(j) * X(j)(0)
                 Next
-                X(i)(1) = (C(i)(1) - suma) / A(i)(i)
+                X(i)(0) = (C(i)(0) - suma) / A(i)(i)
             Next
         End If
 

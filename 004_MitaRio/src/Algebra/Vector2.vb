@@ -41,6 +41,7 @@ Public NotInheritable Class Vector2
     Dim maxTemp As Double = 0
     Dim n As Integer = v1.Count()
 
+    For pass As Integer = 1 To n \ 2
     For j As Integer = 0 To n - 2
       minTemp = Math.Min(v1(j), v1(j + 1))
       maxTemp = Math.Max(v1(j), v1(j + 1))
@@ -53,6 +54,7 @@ Public NotInheritable Class Vector2
       maxTemp = Math.Max(v1(j), v1(j - 1))
       v1(j) = maxTemp
       v1(j - 1) = minTemp
+    Next
     Next
 
     Return v1
@@ -339,11 +341,12 @@ Public NotInheritable Class Vector2
     Dim resultVector2 As New List(Of Double)()
     Dim v As Double = 0
     Dim trincas As Double() = Vector2.Trunc(v1)
-    For Each e In trincas
-      If e > 0 Then
+    For i As Integer = 0 To len - 1
+      Dim e As Double = trincas(i)
+      If v1(i) > e Then
         v = e + 1
       Else
-        If e < 0 Then
+        If v1(i) < e Then
           v = e - 1
         Else
           v = e
