@@ -1,0 +1,6 @@
+''' <summary>
+''' Kind of object that a member design request names (cBridgeDesignRequestMember.GetSelectedMembers).
+''' </summary>
+Public Enum eItemType
+    Objects = 0
+End Enum

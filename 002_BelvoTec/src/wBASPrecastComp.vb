@@ -1,0 +1,16 @@
+''' <summary>
+''' Wrapper for cBASPrecastComp, a child of the advanced superstructure. The interface declares no members, so the
+''' wrapper only holds the object behind it.
+''' </summary>
+Friend Class wBASPrecastComp
+    Inherits cWrapper(Of cBASPrecastComp)
+    Implements cBASPrecastComp
+
+    Public Sub New(objInner As Object)
+        MyBase.New(objInner)
+    End Sub
+
+    Public Sub New(ByVal channelName As String)
+        MyBase.New(channelName)
+    End Sub
+End Class
