@@ -9,7 +9,6 @@ using UnityEngine.UI;
 using GameDevWare.Serialization;
 using System.IO;
 using System.Xml.Serialization;
-using Serializer;
 
 /// <summary>
 /// Editor for one frame section at a time. It reads and writes the shared model in

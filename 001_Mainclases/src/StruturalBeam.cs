@@ -214,7 +214,7 @@ public class StruturalBeam : MonoBehaviour
                     int num =int.Parse(barNumber1.text);
                     // Top bars get -90 and bottom bars get 90, and each is put on its own ADC line
                     // number.
-                    beam.Create_Long_Rebar(gismoBall1.position, gismoBall2.position, dropdownBeamADC.value, ADC_RebarTopBot ? -90 : 90, adl: true, ADC_RebarTopBot?rebarTopADCline: rebarBotADCline, num);
+                    beam.Create_Long_Rebar(gismoBall1.position, gismoBall2.position, dropdownBeamADC.value, ADC_RebarTopBot ? -90 : 90, samedir: true, ADC_RebarTopBot?rebarTopADCline: rebarBotADCline, num);
                     gismoBall2.gameObject.SetActive(false);
                     gismoBall1.gameObject.SetActive(false);
                     ADC_Rebar_count = 0;

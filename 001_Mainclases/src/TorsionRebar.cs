@@ -1,4 +1,4 @@
-using Main_clases.Detailing;
+using static Main_clases.Detailing;
 using UnityEngine;
 using UnityEngine.Events;
 

@@ -306,6 +306,8 @@ namespace Main_clases
             else
             {
                 Hook_Unique_repeated[referncePivotNewList]--;
+                // The group keeps its own copy when this hook is the one standing for it.
+                if (ReferenceEquals(Hook_Unique[referncePivotNewList], _newbarClone_)) Hook_Unique[referncePivotNewList] = (Hook_Rebar_)_newbarClone_.Clone();
                 // The hook is changed before the second IndexOf so it matches a group with the new
                 // bar instead of the old one.
                 _newbarClone_.Change_Rebar_ind( rebarIndex);//Indispensable en caso de que Tie_Rebar_s ha sido cambiado
@@ -346,6 +348,7 @@ namespace Main_clases
             else
             {
                 Ties_Unique_repeated[referncePivotNewList]--;
+                if (ReferenceEquals(Ties_Unique[referncePivotNewList], _newbarClone_)) Ties_Unique[referncePivotNewList] = (Tie_Rebar_circular)_newbarClone_.Clone();
                 // The tie is changed before the second IndexOf so it is grouped by the new bar.
                 _newbarClone_.Change_Rebar_ind(rebarIndex);//Indispensable en caso de que Tie_Rebar_s ha sido cambiado
                 referncePivotNewList = Ties_Unique.IndexOf(_newbarClone_);
@@ -395,6 +398,7 @@ namespace Main_clases
             else
             {
                 Hook_Unique_repeated[referncePivotNewList]--;
+                if (ReferenceEquals(Hook_Unique[referncePivotNewList], _newbarClone_)) Hook_Unique[referncePivotNewList] = (Hook_Rebar_)_newbarClone_.Clone();
                 // The hook is changed before the second IndexOf so it is grouped by its new
                 // angles.
                 _newbarClone_.Change_Angles( angle_A, angle_B);//Indispensable en caso de que Tie_Rebar_s ha sido cambiado

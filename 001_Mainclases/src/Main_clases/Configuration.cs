@@ -32,11 +32,11 @@ namespace Main_clases
         {
             //lee los datos desde el archivo, si el archivo no existe
             //genera saca los datos predeterminados del programa y los guarda en el archivo
-            if (System.IO.File.Exists("Config\\parametros.json"))
+            if (System.IO.File.Exists(System.IO.Path.Combine("Config", "parametros.json")))
             {
                 try
                 {
-                    System.IO.StreamReader file = new System.IO.StreamReader("Config\\parametros.json");
+                    System.IO.StreamReader file = new System.IO.StreamReader(System.IO.Path.Combine("Config", "parametros.json"));
                     Parameters = JsonConvert.DeserializeObject<UserParameters>(file.ReadToEnd());
                     file.Close();
                 }
@@ -44,15 +44,15 @@ namespace Main_clases
                 {
                     // A corrupt parameters file is replaced with the current in-memory parameters,
                     // which are the defaults when nothing was read earlier.
-                    System.IO.File.Delete("Config\\parametros.json");
+                    System.IO.File.Delete(System.IO.Path.Combine("Config", "parametros.json"));
                     string newconfig = GameDevWare.Serialization.Json.SerializeToString(Parameters);
-                    System.IO.File.WriteAllText("Config\\parametros.json", newconfig);
+                    System.IO.File.WriteAllText(System.IO.Path.Combine("Config", "parametros.json"), newconfig);
                 }
             }
             else
             {
                 string newconfig = GameDevWare.Serialization.Json.SerializeToString(Parameters);
-                System.IO.File.WriteAllText("Config\\parametros.json", newconfig);
+                System.IO.File.WriteAllText(System.IO.Path.Combine("Config", "parametros.json"), newconfig);
             }
 
         }
@@ -62,9 +62,9 @@ namespace Main_clases
         /// </summary>
         public static void Read_config()
         {
-            if (System.IO.File.Exists("Config\\Configuracion.cfg"))
+            if (System.IO.File.Exists(System.IO.Path.Combine("Config", "Configuracion.cfg")))
             {
-                System.IO.StreamReader file = new System.IO.StreamReader("Config\\Configuracion.cfg");
+                System.IO.StreamReader file = new System.IO.StreamReader(System.IO.Path.Combine("Config", "Configuracion.cfg"));
                 configuration = JsonConvert.DeserializeObject<Configuration>(file.ReadToEnd());
                 file.Close();
             }

@@ -1,6 +1,6 @@
 using System;
 using System.Collections.Generic;
-using Detailing;
+using static Main_clases.Detailing;
 
 namespace Main_clases
 {

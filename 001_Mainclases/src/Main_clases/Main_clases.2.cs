@@ -4,8 +4,7 @@ using System.Linq;
 using UnityEngine;
 using UnityEngine.UI;
 using TMPro;
-using Detailing;
-using ETABSv1;
+using static Main_clases.Detailing;
 using Newtonsoft.Json;
 
 

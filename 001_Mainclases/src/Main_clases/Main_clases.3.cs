@@ -2,7 +2,7 @@ using System;
 using System.Linq;
 using System.Collections.Generic;
 using UnityEngine;
-using Detailing;
+using static Main_clases.Detailing;
 namespace Main_clases
 {
     [Serializable]
@@ -109,7 +109,7 @@ namespace Main_clases
         {
             Set_long();
             Tie_distribution = new(0, Parameters.Wall_H_spacing, Parameters.Wall_H_spacing, Parameters.Wall_H_spacing, 0f, 0f, Parameters.Wall_Ind_H_Rebars, Parameters.Wall_Ind_H_Rebars, Parameters.Wall_Ind_H_Rebars);
-            Tie_distribution.TripleLine(Long, 0.05d);
+            Tie_distribution.TripleLine(Long, 0.05d, 0.05d, false);
         }
         /// <summary>
         /// Enumerable.Min and Max throw on empty lists, so P1 and P2 need points.

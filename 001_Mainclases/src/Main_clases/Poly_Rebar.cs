@@ -3,10 +3,6 @@ using System;
 using System.Collections.Generic;
 using UnityEngine;
 using System.Linq;
-using Rebar_;
-using static Rebar_.Poly_RebarModifier;
-using static Rebar_.TieRebar;
-using static Rebar_.Rebar_selection;
 
 namespace Main_clases
 {
@@ -744,6 +740,8 @@ namespace Main_clases
             else
             {
                 Ties_Unique_repeated[IndexUnique]--;
+                // The group keeps its own copy when this tie is the one standing for it.
+                if (ReferenceEquals(Ties_Unique[IndexUnique], aTie_Rebar)) Ties_Unique[IndexUnique] = (Tie_Rebar_rectangular)aTie_Rebar.Clone();
                 aTie_Rebar.Change_Rebar_ind(rebarIndex);
                 IndexUnique = Ties_Unique.IndexOf(aTie_Rebar);
                 if (IndexUnique == -1)
@@ -778,6 +776,7 @@ namespace Main_clases
             else
             {
                 Hook_Unique_repeated[IndexUnique]--;
+                if (ReferenceEquals(Hook_Unique[IndexUnique], aHook_Rebar)) Hook_Unique[IndexUnique] = (Hook_Rebar_)aHook_Rebar.Clone();
                 aHook_Rebar.Change_Rebar_ind(rebarIndex);
                 IndexUnique = Hook_Unique.IndexOf(aHook_Rebar);
                 if (IndexUnique == -1)

@@ -1,15 +1,13 @@
 using System;
 using System.Collections.Generic;
 using System.Linq;
-using Unity;
 using UnityEngine;
 using System.Xml.Serialization;
-using static Main_clases.Tie_rebar;
 using System.ComponentModel.Design;
 using UnityEngine.Assertions.Must;
 using UnityEngine.UI;
 using Newtonsoft.Json;
-using Detailing;
+using static Main_clases.Detailing;
 namespace Main_clases
 {
     [Serializable]
@@ -1227,6 +1225,8 @@ namespace Main_clases
             else
             {
                 Ties_Unique_repeated[indexTieUniqu]--;
+                // The group keeps its own copy when this tie is the one standing for it.
+                if (ReferenceEquals(Ties_Unique[indexTieUniqu], tieRebar)) Ties_Unique[indexTieUniqu] = (Tie_Rebar_rectangular)tieRebar.Clone();
                 tieRebar.Change_Rebar_ind(rebarIndex);
                 indexTieUniqu = Ties_Unique.IndexOf(tieRebar);
                 if (indexTieUniqu == -1)
@@ -1268,6 +1268,7 @@ namespace Main_clases
             else
             {
                 Hook_Unique_repeated[indexHookUniqu]--;
+                if (ReferenceEquals(Hook_Unique[indexHookUniqu], hookRebar)) Hook_Unique[indexHookUniqu] = (Hook_Rebar_)hookRebar.Clone();
                 hookRebar.Change_Rebar_ind(rebarIndex);
 
                 indexHookUniqu = Hook_Unique.IndexOf(hookRebar);
@@ -1311,6 +1312,7 @@ namespace Main_clases
             else
             {
                 Hook_Unique_repeated[indexHookUniqu]--;
+                if (ReferenceEquals(Hook_Unique[indexHookUniqu], hookRebar)) Hook_Unique[indexHookUniqu] = (Hook_Rebar_)hookRebar.Clone();
                 hookRebar.Change_Angles(angle_A, angle_B);
                 indexHookUniqu = Hook_Unique.IndexOf(hookRebar);
 

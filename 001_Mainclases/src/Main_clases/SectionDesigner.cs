@@ -1,7 +1,6 @@
 using System;
 using System.Collections.Generic;
 using UnityEngine;
-using Rebar_;
 namespace Main_clases 
 {
     /// <summary>

@@ -1,7 +1,7 @@
 using System.Collections.Generic;
 using UnityEngine;
 using System.Linq;
-using Detailing;
+using static Main_clases.Detailing;
 using System;
 
 namespace Main_clases
@@ -1762,7 +1762,7 @@ namespace Main_clases
                     }
                     else
                     {
-                        Bot_Loc_E.Add(local0);
+                        ind_Sec_Long_Bot_e.Add(local0);
                         if (!Location_Long_Bot.Contains(local0))
                             Location_Long_Bot.Add(local0);
                         local0 = (rebar_pos + br_pos - lk);
@@ -1772,7 +1772,7 @@ namespace Main_clases
                             Bot_Bar_Area[Bot_Bar_Area.Count - 1] = Bot_Bar_Area[Bot_Bar_Area.Count - 1] * (local0 + lk - p_R[0]) / lk;
                             local0 = p_R[0];
                         }
-                        ind_Sec_Long_Bot_e.Add(local0);
+                        Bot_Loc_E.Add(local0);
                         if (!Location_Long_Bot.Contains(local0))
                             Location_Long_Bot.Add(local0);
                     }
@@ -1841,7 +1841,7 @@ namespace Main_clases
                     }
                     else
                     {
-                        Top_Loc_E.Add(local0);
+                        ind_Sec_Long_Top_e.Add(local0);
                         if (!Location_Long_Top.Contains(local0))
                             Location_Long_Top.Add(local0);
                         local0 = (rebar_pos + br_pos - lk);
@@ -1851,7 +1851,7 @@ namespace Main_clases
                             Top_bar_Area[Top_bar_Area.Count - 1] = Top_bar_Area[Top_bar_Area.Count - 1] * (local0 + lk - p_R[0]) / lk;
                             local0 = p_R[0];
                         }
-                        ind_Sec_Long_Top_e.Add(local0);
+                        Top_Loc_E.Add(local0);
                         if (!Location_Long_Top.Contains(local0))
                             Location_Long_Top.Add(local0);
                     }

@@ -1,6 +1,5 @@
 using Newtonsoft.Json;
 using UnityEngine;
-using static Main_clases.Structural_Elements;
 namespace Main_clases
 {
 	/// <summary>

@@ -1,4 +1,4 @@
-using Detailing;
+using static Main_clases.Detailing;
 using System;
 using System.Collections.Generic;
 

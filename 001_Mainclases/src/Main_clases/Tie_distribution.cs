@@ -2,7 +2,7 @@ using System;
 using Main_clases;
 using System.Collections.Generic;
 using Newtonsoft.Json;
-using Detailing;
+using static Main_clases.Detailing;
 
 namespace Main_clases
 {

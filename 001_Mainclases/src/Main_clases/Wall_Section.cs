@@ -1,7 +1,7 @@
 using System;
 using System.Collections.Generic;
 using System.Linq;
-using Detailing;
+using static Main_clases.Detailing;
 using Main_clases;
 
 namespace Main_clases
