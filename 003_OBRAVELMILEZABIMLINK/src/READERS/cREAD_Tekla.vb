@@ -98,9 +98,10 @@ Public MustInherit Class cRead_Tekla
 
         frameinfo.StartPoint = infoFrame.StartPoint
         frameinfo.EndPoint = infoFrame.EndPoint
-        frameinfo.LocalAxes = New sInfo_FrameLocalAxes
+        Dim infoLa As New sInfo_FrameLocalAxes
         ' The rotation offset becomes the frame's local axis angle.
-        frameinfo.LocalAxes.Angle = infoFrame.Position.RotationOffset
+        infoLa.Angle = infoFrame.Position.RotationOffset
+        frameinfo.LocalAxes = infoLa
         Return frameinfo
     End Function
 End Class
@@ -114,8 +115,9 @@ Public NotInheritable Class CLASS_TEKLA_TO_MILEZA
         frameinfo.Section = infoFrame.Profile.ProfileString
         frameinfo.StartPoint = infoFrame.StartPoint
         frameinfo.EndPoint = infoFrame.EndPoint
-        frameinfo.LocalAxes = New sInfo_FrameLocalAxes
-        frameinfo.LocalAxes.Angle = infoFrame.Position.RotationOffset
+        Dim infoLa As New sInfo_FrameLocalAxes
+        infoLa.Angle = infoFrame.Position.RotationOffset
+        frameinfo.LocalAxes = infoLa
         Return frameinfo
     End Function
     Public Sub SetValues_FromTeklaBeam(teklaBeam As Beam)

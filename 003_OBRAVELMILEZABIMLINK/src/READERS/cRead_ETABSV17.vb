@@ -155,6 +155,7 @@ Namespace READERS
             callresult = csimodel.SelectObj.GetSelected(Structures.numberofnames, Structures.elementstype, Structures.elementsname)
 
             For i = 0 To Structures.numberofnames - 1
+                Structures.frameTypeCollection = eFrameDesignOrientation.Other
                 callresult = csimodel.FrameObj.GetDesignOrientation(Structures.elementsname(i), Structures.frameTypeCollection)
                 If Structures.frameTypeCollection = eFrameDesignOrientationProp Then
                     L_Column_NAMES.Add(Structures.elementsname(i))
@@ -182,6 +183,7 @@ Namespace READERS
             Dim L_Beam_types As New List(Of Integer)
             callresult = csimodel.SelectObj.GetSelected(Structures.numberofnames, Structures.elementstype, Structures.elementsname)
             For i = 0 To Structures.numberofnames - 1
+                Structures.frameTypeCollection = eFrameDesignOrientation.Other
                 callresult = csimodel.FrameObj.GetDesignOrientation(Structures.elementsname(i), Structures.frameTypeCollection)
                 If Structures.frameTypeCollection = eFrameDesignOrientationProp Then
                     L_Beam_NAMES.Add(Structures.elementsname(i))
@@ -204,6 +206,7 @@ Namespace READERS
             Dim L_Brace_types As New List(Of Integer)
             callresult = csimodel.SelectObj.GetSelected(Structures.numberofnames, Structures.elementstype, Structures.elementsname)
             For i = 0 To Structures.numberofnames - 1
+                Structures.frameTypeCollection = eFrameDesignOrientation.Other
                 callresult = csimodel.FrameObj.GetDesignOrientation(Structures.elementsname(i), Structures.frameTypeCollection)
                 If Structures.frameTypeCollection = eFrameDesignOrientationProp Then
                     L_Brace_NAMES.Add(Structures.elementsname(i))
@@ -229,6 +232,7 @@ Namespace READERS
             callresult = csimodel.SelectObj.GetSelected(Structures.numberofnames, Structures.elementstype, Structures.elementsname)
 
             For i = 0 To Structures.numberofnames - 1
+                Structures.areaTypeCollection = eAreaDesignOrientation.Other
                 callresult = csimodel.AreaObj.GetDesignOrientation(Structures.elementsname(i), Structures.areaTypeCollection)
                 If Structures.areaTypeCollection = eAreaDesignOrientationProp Then
                     L_Floors_NAMES.Add(Structures.elementsname(i))
@@ -253,6 +257,7 @@ Namespace READERS
             callresult = csimodel.SelectObj.GetSelected(Structures.numberofnames, Structures.elementstype, Structures.elementsname)
 
             For i = 0 To Structures.numberofnames - 1
+                Structures.areaTypeCollection = eAreaDesignOrientation.Other
                 callresult = csimodel.AreaObj.GetDesignOrientation(Structures.elementsname(i), Structures.areaTypeCollection)
                 If Structures.areaTypeCollection = eAreaDesignOrientationProp Then
                     L_Column_NAMES.Add(Structures.elementsname(i))

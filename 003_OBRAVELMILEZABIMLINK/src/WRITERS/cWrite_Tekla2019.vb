@@ -22,10 +22,10 @@ Namespace WRITERS
       ''' Obtiene la lista de pisos en Tekla
       ''' </summary>
       ''' <returns></returns>
-      Public Shared Function Get_ListOf_Floors_From_InfoAreaFloor(listof_infos As List(Of INFO_STRUCTURES.sInfo_AreaFloor)) As List(Of Model.ContourPlate)
-         Dim mylist_of_tekla_floors As New List(Of Model.ContourPlate)
+      Public Shared Function Get_ListOf_Floors_From_InfoAreaFloor(listof_infos As List(Of INFO_STRUCTURES.sInfo_AreaFloor)) As List(Of ContourPlate)
+         Dim mylist_of_tekla_floors As New List(Of ContourPlate)
          For Each myinfoarea As INFO_STRUCTURES.sInfo_AreaFloor In listof_infos
-            Dim myfloor As New Model.ContourPlate
+            Dim myfloor As New ContourPlate
             myfloor.Contour = myinfoarea.Contour
             ' Example: Name "B12", Label "B5" and Story "Story2" give "EC:B12:B5:Story2".
             myfloor.Name = String.Format(formatName, myinfoarea.Name, myinfoarea.Label, myinfoarea.Story)
@@ -50,10 +50,10 @@ Namespace WRITERS
       ''' Obtiene la lista de muros en Tekla
       ''' </summary>
       ''' <returns></returns>
-      Public Shared Function Get_ListOf_Walls_From_InfoAreaWall(ByVal listof_areasinfo As List(Of INFO_STRUCTURES.sInfo_AreaWalls)) As List(Of Model.Beam)
-         Dim mylist_of_tekla_walls As New List(Of Model.Beam)
+      Public Shared Function Get_ListOf_Walls_From_InfoAreaWall(ByVal listof_areasinfo As List(Of INFO_STRUCTURES.sInfo_AreaWalls)) As List(Of Beam)
+         Dim mylist_of_tekla_walls As New List(Of Beam)
          For Each myareainfo As INFO_STRUCTURES.sInfo_AreaWalls In listof_areasinfo
-            Dim mywall As New Model.Beam(Model.Beam.BeamTypeEnum.PANEL)
+            Dim mywall As New Beam(Beam.BeamTypeEnum.PANEL)
             mywall.Name = String.Format(formatName, myareainfo.Name, myareainfo.Label, myareainfo.Story)
             mywall.Finish = myareainfo.GUID
             mywall.Position.Depth = Position.DepthEnum.FRONT
@@ -72,10 +72,10 @@ Namespace WRITERS
         ''' Obtiene la lista de muros en Tekla
         ''' </summary>
         ''' <returns></returns>
-        Public Shared Function Get_ListOf_HelixWalls_From_InfoAreaWall(ByVal listof_areasinfo As List(Of INFO_STRUCTURES.sInfo_AreaWalls)) As List(Of Model.Beam)
-        Dim mylist_of_tekla_walls As New List(Of Model.Beam)
+        Public Shared Function Get_ListOf_HelixWalls_From_InfoAreaWall(ByVal listof_areasinfo As List(Of INFO_STRUCTURES.sInfo_AreaWalls)) As List(Of Beam)
+        Dim mylist_of_tekla_walls As New List(Of Beam)
         For Each myareainfo As INFO_STRUCTURES.sInfo_AreaWalls In listof_areasinfo
-            Dim mywall As New Model.Beam(Model.Beam.BeamTypeEnum.PANEL)
+            Dim mywall As New Beam(Beam.BeamTypeEnum.PANEL)
             mywall.Name = String.Format(formatName, myareainfo.Name, myareainfo.Label, myareainfo.Story)
                 ' Helix walls put fixed text in Finish instead of the GUID. The source GUID is
                 ' stored in the ID_GUID_ETABS user property below instead.
@@ -108,10 +108,10 @@ Namespace WRITERS
       ''' Obtiene la lista de vigas en Tekla
       ''' </summary>
       ''' <returns></returns>
-      Public Shared Function Get_ListOf_Beams_From_LofInfoFrames(listof_framesinfo As List(Of INFO_STRUCTURES.sInfo_FrameBase)) As List(Of Model.Beam)
-      Dim mylistofbeams As New List(Of Model.Beam)
+      Public Shared Function Get_ListOf_Beams_From_LofInfoFrames(listof_framesinfo As List(Of INFO_STRUCTURES.sInfo_FrameBase)) As List(Of Beam)
+      Dim mylistofbeams As New List(Of Beam)
       For Each myframeinfo As INFO_STRUCTURES.sInfo_FrameBase In listof_framesinfo
-         Dim mybeam As New Model.Beam(Model.Beam.BeamTypeEnum.BEAM)
+         Dim mybeam As New Beam(Beam.BeamTypeEnum.BEAM)
          mybeam.Name = String.Format(formatName, myframeinfo.Name, myframeinfo.Label, myframeinfo.Story)
          mybeam.Finish = myframeinfo.GUID
          mybeam.Position.Depth = Position.DepthEnum.BEHIND
@@ -139,11 +139,11 @@ Namespace WRITERS
       ''' Obtiene la lista de arriostramientos en Tekla
       ''' </summary>
       ''' <returns></returns>
-      Public Shared Function Get_ListOf_Braces_From_LofInfoFrames(listof_framesinfo As List(Of INFO_STRUCTURES.sInfo_FrameBase)) As List(Of Model.Beam)
-      Dim mylistofbeams As New List(Of Model.Beam)
+      Public Shared Function Get_ListOf_Braces_From_LofInfoFrames(listof_framesinfo As List(Of INFO_STRUCTURES.sInfo_FrameBase)) As List(Of Beam)
+      Dim mylistofbeams As New List(Of Beam)
       Dim [myclass] As New READERS.ZENLELIX.CLASS_ETABS_TO_MILEZA
       For Each myframeinfo As INFO_STRUCTURES.sInfo_FrameBase In listof_framesinfo
-         Dim mybeam As New Model.Beam(Model.Beam.BeamTypeEnum.BEAM)
+         Dim mybeam As New Beam(Beam.BeamTypeEnum.BEAM)
          mybeam.Name = String.Format(formatName, myframeinfo.Name, myframeinfo.Label, myframeinfo.Story)
          mybeam.Finish = myframeinfo.GUID
          ' Braces use MIDDLE for both depth and plane, so they sit centered on their reference
@@ -167,10 +167,10 @@ Namespace WRITERS
       ''' Obtiene la lista de columnas en Tekla
       ''' </summary>
       ''' <returns></returns>
-      Public Shared Function Get_ListOf_Column_From_LofInfoFrames(listof_framesinfo As List(Of INFO_STRUCTURES.sInfo_FrameBase)) As List(Of Model.Beam)
-      Dim mylist_of_tekla_column As New List(Of Model.Beam)
+      Public Shared Function Get_ListOf_Column_From_LofInfoFrames(listof_framesinfo As List(Of INFO_STRUCTURES.sInfo_FrameBase)) As List(Of Beam)
+      Dim mylist_of_tekla_column As New List(Of Beam)
          For Each myinfo As INFO_STRUCTURES.sInfo_FrameBase In listof_framesinfo
-         Dim mycolumn As New Model.Beam(Model.Beam.BeamTypeEnum.COLUMN)
+         Dim mycolumn As New Beam(Beam.BeamTypeEnum.COLUMN)
          mycolumn.Name = String.Format(formatName, myinfo.Name, myinfo.Label, myinfo.Story)
          mycolumn.Finish = myinfo.GUID
          mycolumn.Position.Depth = Position.DepthEnum.MIDDLE
@@ -198,12 +198,12 @@ Namespace WRITERS
       ''' Obtiene la lista de vigas en Tekla
       ''' </summary>
       ''' <returns></returns>
-      Public Shared Function Get_ListOf_Beams_From_LofInfoFrames2(listof_framesinfo As List(Of INFO_STRUCTURES.sInfo_FrameBase)) As List(Of Model.Beam)
+      Public Shared Function Get_ListOf_Beams_From_LofInfoFrames2(listof_framesinfo As List(Of INFO_STRUCTURES.sInfo_FrameBase)) As List(Of Beam)
       ' Matches the beam conversion above, but without the rigid-zone end offsets, so the ends sit
       ' exactly on StartPoint and EndPoint.
-      Dim mylistofbeams As New List(Of Model.Beam)
+      Dim mylistofbeams As New List(Of Beam)
       For Each myframeinfo As INFO_STRUCTURES.sInfo_FrameBase In listof_framesinfo
-         Dim mybeam As New Model.Beam(Model.Beam.BeamTypeEnum.BEAM)
+         Dim mybeam As New Beam(Beam.BeamTypeEnum.BEAM)
          mybeam.Name = String.Format(formatName, myframeinfo.Name, myframeinfo.Label, myframeinfo.Story)
          mybeam.Finish = myframeinfo.GUID
          mybeam.Position.Depth = Position.DepthEnum.BEHIND
