@@ -43,6 +43,12 @@ namespace TestCoreDrawer.AutoCAD
                 }
                 catch
                 {
+                    // Without COM the ProgID is not resolved; the setting may name the program's type.
+                    var type = Type.GetType(id);
+                    if (type != null)
+                    {
+                        acadLinkBase = Activator.CreateInstance(type, true);
+                    }
                 }
             }
         }

@@ -25,9 +25,7 @@ namespace TestCoreDrawer.JalneRia
             TemplateFileName = fileLibrary;
             this.TemplateBlockName = TemplateBlockName;
             TemplateAcDbType = TemplateTypeAcDb;
-            // Sets InsertionPoint, while the insert in Init_NewInstanceOfTemplate reads
-            // TemplateInsertionPoint.
-            InsertionPoint = InsertPoint;
+            TemplateInsertionPoint = InsertPoint;
             Init_NewInstanceOfTemplate();
         }
 

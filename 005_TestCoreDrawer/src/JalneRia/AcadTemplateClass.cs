@@ -78,9 +78,7 @@ namespace TestCoreDrawer.JalneRia
         {
             get
             {
-                // Unboxes straight to double, so a Z_INDEX stored as any other type throws
-                // InvalidCastException.
-                if ((double)GetBlockVariable("Z_INDEX") > 0)
+                if (Convert.ToDouble(GetBlockVariable("Z_INDEX")) > 0)
                     return true;
                 else
                     return false;
@@ -102,8 +100,8 @@ namespace TestCoreDrawer.JalneRia
             // A value that is not an AcadTemplateClass throws InvalidCastException here.
             AcadTemplateClass otherObj = (AcadTemplateClass)otherObjRef;
             string dynamicProp = "Z_INDEX";
-            double thisIndex = (double)this.GetBlockVariable(dynamicProp);
-            double compareIndex = (double)otherObj.GetBlockVariable(dynamicProp);
+            double thisIndex = Convert.ToDouble(this.GetBlockVariable(dynamicProp));
+            double compareIndex = Convert.ToDouble(otherObj.GetBlockVariable(dynamicProp));
             // Descending order: the higher Z_INDEX sorts first, e.g. 3 comes before 1.
             if (thisIndex > compareIndex)
                 result = -1;
@@ -127,7 +125,7 @@ namespace TestCoreDrawer.JalneRia
 
             for (int i = 1; i < regions.Count; i++)
             {
-                result.Boolean(Enums.BooleanOp.acUnion, regions[i]);
+                result.Boolean(AutoCAD.Enums.BooleanOp.acUnion, regions[i]);
             }
             return result;
         }
@@ -235,7 +233,7 @@ namespace TestCoreDrawer.JalneRia
 
             for (int i = 1; i < regions.Count; i++)
             {
-                result.Boolean(Enums.BooleanOp.acSubstraction, regions[i]);
+                result.Boolean(AutoCAD.Enums.BooleanOp.acSubstraction, regions[i]);
                 // Updates after each subtraction so the next one acts on the current shape.
                 result.Update();
             }
@@ -249,7 +247,7 @@ namespace TestCoreDrawer.JalneRia
 
             // Only one region is built from all exploded entities, so the sort and the loop see a
             // single item.
-            regions.Add(Application.ActiveDocument.ModelSpace.AddRegion(geometries)); 
+            regions.Add(Application.ActiveDocument.ModelSpace.AddRegion(new AcadEntityArray(geometries).Entities)); 
             
             return regions;
         }

@@ -57,11 +57,12 @@ namespace TestCoreDrawer.JalneRia
         public void CreateInstance(string filename, string blockName, PointF insertPoint)
         {
             // Sets millimetres before the import and insert, so blocks are placed in those units.
-            Application.ActiveDocument.ModelSpace.Units = Enums.AcInsertUnits.acInsertUnitsMillimeters;
+            Application.ActiveDocument.ModelSpace.Units = AutoCAD.Enums.AcInsertUnits.acInsertUnitsMillimeters;
             Import(filename);
             var blockref = Application.ActiveDocument.ModelSpace.InsertBlock(insertPoint, blockName, 1, 1, 1, 0);
             // Hidden; only its templates are meant to show after InsertToModel.
             blockref.Visible = false;
+            acadLinkBase = Application.ActiveDocument.HandleToObject(blockref.Handle);
 
             AcadFileName = filename;
             AcadBlockName = blockName;

@@ -1,6 +1,5 @@
 using TestCoreDrawer.AutoCAD.Classes2D;
 using TestCoreDrawer.AutoCAD.Enums;
-using TestCoreDrawer.AutoCAD.Interfaces.DXF;
 using TestCoreDrawer.JalneRia;
 
 // =========================================================

@@ -235,7 +235,7 @@ namespace TestCoreDrawer.ZenneVik
                 // The first bolt is copied NoBolts times about the arc centre over InnerAngle,
                 // with the sign setting the direction. Each arc replaces AnchorageElements, so
                 // after the loop it holds the bolts of the last arc processed.
-                AnchorageElements = lineA.ArrayPolar(anchorInfo.BoltInfo.NoBolts, alignmenScalar * anchorInfo.InnerAngle, arcA.Center);
+                AnchorageElements = ((object[])lineA.ArrayPolar(anchorInfo.BoltInfo.NoBolts, alignmenScalar * anchorInfo.InnerAngle, AutoCAD.Interop.DrawingUtilities.PointToAcadPt(arcA.Center))).Select(o => new AcadEntityClass(o)).ToList();
 
                 // The offset is carried to the next element as separation minus leftover, the same
                 // as for lines.

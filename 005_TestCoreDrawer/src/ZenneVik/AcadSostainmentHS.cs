@@ -3,7 +3,6 @@ using TestCoreDrawer.AutoCAD;
 using TestCoreDrawer.AutoCAD.Classes;
 using TestCoreDrawer.AutoCAD.Classes2D;
 using TestCoreDrawer.AutoCAD.Enums;
-using TestCoreDrawer.AutoCAD.Interfaces.DXF;
 using TestCoreDrawer.JalneRia;
 
 // =========================================================

@@ -9,6 +9,6 @@ namespace TestCoreDrawer.ZenneVik
         public static double dm = 100;
         public static double cm = 10;
         public static double mm = 1;
-        public static double inches = 31.415;
+        public static double inches = 25.4;
     }
 }

@@ -14,18 +14,17 @@ namespace TestCoreDrawer.AutoCAD.AbstractClasses
         /// </summary>
         public virtual AcadApplicationClass Application
         {
-            // Each read builds a new wrapper around the late-bound Application of acadLinkBase, so
-            // acadLinkBase must be set and expose Application, or the dynamic call throws at
-            // runtime.
+            // Each read builds a new wrapper around the late-bound Application of acadLinkBase;
+            // while acadLinkBase is not set yet, a new link supplies the application.
             get
             {
                 //Obtain the Application from the current acadLinkBase
-                return new AcadApplicationClass(((dynamic)this.acadLinkBase).Application);
+                return new AcadApplicationClass(((dynamic)(this.acadLinkBase ?? new AcadLinkClass().GetLinkedBase())).Application);
             }
         }
         /// <summary>
         /// Reference to the currently linked Object with AutoCAD
         /// </summary>
-        protected object acadLinkBase;
+        protected dynamic acadLinkBase;
     }
 }

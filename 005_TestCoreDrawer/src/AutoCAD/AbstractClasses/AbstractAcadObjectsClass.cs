@@ -44,7 +44,7 @@ namespace TestCoreDrawer.AutoCAD.AbstractClasses
 
         public virtual MM Add(string Name)
         {
-            return acadLinkBase.Add(Name);
+            return Wrap(acadLinkBase.Add(Name));
         }
 
         public virtual dynamic Add1(string Name)
@@ -100,8 +100,10 @@ namespace TestCoreDrawer.AutoCAD.AbstractClasses
 
         public virtual MM Item(int index)
         {
-            return (MM)acadLinkBase.Item(index);
+            return Wrap(acadLinkBase.Item(index));
         }
+
+        private MM Wrap(object raw) => (MM)Activator.CreateInstance(typeof(MM), raw);
 
         public virtual dynamic Item1(int index)
         {

@@ -29,6 +29,11 @@ namespace TestCoreDrawer.AutoCAD.Classes
         {
             acadLinkBase = acadLinkedVar;
         }
+
+        public AcadHatchClass(string handle) : base(handle)
+        {
+        }
+
         public virtual double Area => acadLinkBase.Area;
 
         public virtual bool AssociativeHatch
@@ -141,8 +146,6 @@ namespace TestCoreDrawer.AutoCAD.Classes
             this.patternType = patternType;
             patternName = name;
             this.associativity = associativity;
-            // The wrapper and the created hatch are both put on the HELPER layer.
-            Layer = "HELPER";
             patternAngle = 0;
             CreateGeometry();
         }
@@ -157,19 +160,18 @@ namespace TestCoreDrawer.AutoCAD.Classes
             try
             {
                 AcadDocumentClass acadDocumentLinkBase = new AcadDocumentClass(acadLink.GetLink().ActiveDocument);
-                // Reads InsertionPoint from acadLinkBase before any hatch exists; pt is later the
-                // base point for scaling the new hatch back up.
-                double[] pt = DrawingUtilities.PointToAcadPt(InsertionPoint);
-                // Boundaries are shrunk by 0.001 about the insertion point before hatching and the
-                // hatch is scaled by 1 / 0.001 = 1000 afterwards, so the final hatch returns to
-                // the original size. The boundary entities themselves stay shrunk.
+                // The origin is the base point for shrinking the boundaries and scaling back.
+                PointF basePoint = new PointF(0, 0);
+                double[] pt = DrawingUtilities.PointToAcadPt(basePoint);
+                // Boundaries are shrunk by 0.001 about the origin before hatching; the hatch and
+                // the boundaries are scaled by 1 / 0.001 = 1000 afterwards, back to their size.
                 double scale = 0.001;
 
                 AcadEntityArray outerObj = new AcadEntityArray(outerObjHandles);
                 AcadEntityArray innerObj = new AcadEntityArray(innerObjHandles);
 
-                outerObj.ScaleEntities(InsertionPoint, scale);
-                innerObj.ScaleEntities(InsertionPoint, scale);
+                outerObj.ScaleEntities(basePoint, scale);
+                innerObj.ScaleEntities(basePoint, scale);
 
                 if (!(innerObj.IsEmpty || outerObj.IsEmpty))
                 {
@@ -184,6 +186,9 @@ namespace TestCoreDrawer.AutoCAD.Classes
                     hatchObj.Layer = "HELPER";
                     hatchObj.PatternAngle = patternAngle;
                     hatchObj.ScaleEntity(pt, 1 / scale);
+                    acadLinkBase = hatchObj.acadLinkBase;
+                    outerObj.ScaleEntities(basePoint, 1 / scale);
+                    innerObj.ScaleEntities(basePoint, 1 / scale);
 
                     hatchObj.Update();
                 }
@@ -248,7 +253,7 @@ namespace TestCoreDrawer.AutoCAD.Classes
             // Assumes the hatch command produced the newest entity in model space; if the pick
             // found no closed boundary, the last entity is whatever existed before.
             AcadEntityClass entity = acadLink.GetLink().ActiveDocument.ModelSpace.GetLastEntity();
-            AcadHatchClass hatch = new AcadHatchClass((object)entity.Handle);
+            AcadHatchClass hatch = new AcadHatchClass(entity.Handle);
             return hatch;
         }
         public static AcadHatchClass Add(AcadGroupClass acadGroup, HatchPatternType patternType, string patternName)
@@ -262,7 +267,7 @@ namespace TestCoreDrawer.AutoCAD.Classes
             AcadLinkClass acadLink = new AcadLinkClass();
             acadLink.GetLink().ActiveDocument.SendCommand(sb.ToString());
             AcadEntityClass entity = acadLink.GetLink().ActiveDocument.ModelSpace.GetLastEntity();
-            AcadHatchClass hatch = new AcadHatchClass((object)entity.Handle);
+            AcadHatchClass hatch = new AcadHatchClass(entity.Handle);
             return hatch;
         }
     }

@@ -85,116 +85,232 @@ namespace TestCoreDrawer.AutoCAD.Classes
     }
 
     /// <summary>
-    /// An AutoCAD Text.
+    /// Members not backed by an auto-property pass straight through to the linked drawing object on
+    /// each access.
     /// </summary>
     public class AcadTextClass : AcadEntityClass
     {
+        /// <summary>
+        /// Snapshot taken once in the constructor; later setter calls on this wrapper update the
+        /// drawing object but leave this copy unchanged.
+        /// </summary>
+        private InfoProAcadText InfoTEXT;
 
-        /// <summary>An AutoCAD.Interop.AcadText</summary>
-        /// <param name="acadLinkedVar"></param>
-        public AcadTextClass(Object acadLinkedVar)
+        public AcadTextClass(object acadLinkedVar)
         {
-            // Every property below resolves against this object at run time, so a wrong or
-            // released COM object only fails when a member is first used.
+            // The linked object is stored before the snapshot is built, because each initializer
+            // below reads through acadLinkBase.
             this.acadLinkBase = acadLinkedVar;
+            // Every member is read through the dynamic binder, so a linked object lacking any of
+            // these members throws at run time here, before the wrapper exists.
+            this.InfoTEXT = new InfoProAcadText
+            {
+                Backward = this.acadLinkBase.Backward,
+                UpsideDown = this.acadLinkBase.UpsideDown,
+                Height = this.acadLinkBase.Height,
+                ObliqueAngle = this.acadLinkBase.ObliqueAngle,
+                Rotation = this.acadLinkBase.Rotation,
+                ScaleFactor = this.acadLinkBase.ScaleFactor,
+                Thickness = this.acadLinkBase.Thickness,
+                Alignment = (AcAlignment)this.acadLinkBase.Alignment,
+                HorizontalAlignment = (AcHorizontalAlignment)this.acadLinkBase.HorizontalAlignment,
+                VerticalAlignment = (AcVerticalAlignment)this.acadLinkBase.VerticalAlignment,
+                TextGenerationFlag = this.acadLinkBase.TextGenerationFlag,
+                StyleName = this.acadLinkBase.StyleName,
+                TextString = this.acadLinkBase.TextString
+            };
         }
 
         /// <summary>
-        /// Text style name [Read/write]
-        /// 文字字符样式的名称。
+        /// Returns the same snapshot instance each time, not a fresh read; callers that change its
+        /// fields change what every later caller sees.
         /// </summary>
-        public virtual string StyleName
+        public virtual InfoProAcadText TextProp
         {
             get
             {
-                // Dynamic binding defers the member lookup to AutoCAD; a missing property raises a
-                // runtime binder exception here, not a compile error.
-                dynamic acadText = acadLinkBase;
-                return acadText.StyleName;
-            }
-            set
-            {
-                dynamic acadText = acadLinkBase;
-                // The style name is passed through unchecked, so AutoCAD decides whether an
-                // unknown style is accepted.
-                acadText.StyleName = value;
+                return this.InfoTEXT;
             }
         }
 
         /// <summary>
-        /// Height of the text [Read/write]
-        /// 文字的高度。
+        /// Auto-property: reading or writing it never touches the drawing object, so it can differ
+        /// from TextProp.Alignment, which holds the value read in the constructor.
         /// </summary>
+        public virtual AcAlignment Alignment { get; set; }
+
+        public virtual bool Backward
+        {
+            get
+            {
+                return this.acadLinkBase.Backward;
+            }
+
+            set
+            {
+                this.acadLinkBase.Backward = value;
+            }
+        }
+
         public virtual double Height
         {
             get
             {
-                dynamic acadText = acadLinkBase;
-                return acadText.Height;
+                return this.acadLinkBase.Height;
             }
+
             set
             {
-                dynamic acadText = acadLinkBase;
-                acadText.Height = value;
+                this.acadLinkBase.Height = value;
             }
         }
 
         /// <summary>
-        /// Rotation of the text [Read/write]
-        /// 文字的旋转角度（单位：弧度）。
+        /// Like Alignment, this is stored only in the wrapper and is not written to the drawing
+        /// object.
         /// </summary>
-        public virtual double Rotation
-        {
-            get
-            {
-                dynamic acadText = acadLinkBase;
-                // The value is in radians, matching the settings struct, so no degree conversion
-                // belongs here.
-                return acadText.Rotation;
-            }
-            set
-            {
-                dynamic acadText = acadLinkBase;
-                acadText.Rotation = value;
-            }
-        }
+        public virtual AcHorizontalAlignment HorizontalAlignment { get; set; }
 
         /// <summary>
-        /// 文字字符串。
-        /// </summary>
-        public virtual string TextString
-        {
-            get
-            {
-                dynamic acadText = acadLinkBase;
-                return acadText.TextString;
-            }
-            set
-            {
-                dynamic acadText = acadLinkBase;
-                acadText.TextString = value;
-            }
-        }
-
-        /// <summary>
-        /// 文字的插入基点坐标。
+        /// Converted through DrawingUtilities on every read and write; PointF carries two
+        /// coordinates only.
         /// </summary>
         public virtual PointF InsertionPoint
         {
             get
             {
-                dynamic acadText = acadLinkBase;
-                // AutoCAD returns a coordinate array; the helper turns it into a two-dimensional
-                // point.
-                return DrawingUtilities.AcadPtToPoint(acadText.InsertionPoint);
+                return DrawingUtilities.AcadPtToPoint(this.acadLinkBase.InsertionPoint);
             }
+
             set
             {
-                dynamic acadText = acadLinkBase;
-                // The point is converted back to AutoCAD's coordinate form before assignment,
-                // because the COM property does not take a PointF.
-                acadText.InsertionPoint = DrawingUtilities.PointToAcadPt(value);
+                this.acadLinkBase.InsertionPoint = DrawingUtilities.PointToAcadPt(value);
             }
         }
+
+        public virtual double ObliqueAngle
+        {
+            get
+            {
+                return this.acadLinkBase.ObliqueAngle;
+            }
+
+            set
+            {
+                this.acadLinkBase.ObliqueAngle = value;
+            }
+        }
+
+        public virtual double Rotation
+        {
+            get
+            {
+                return this.acadLinkBase.Rotation;
+            }
+
+            set
+            {
+                this.acadLinkBase.Rotation = value;
+            }
+        }
+
+        public virtual double ScaleFactor
+        {
+            get
+            {
+                return this.acadLinkBase.ScaleFactor;
+            }
+
+            set
+            {
+                this.acadLinkBase.ScaleFactor = value;
+            }
+        }
+
+        public virtual string StyleName
+        {
+            get
+            {
+                return this.acadLinkBase.StyleName;
+            }
+
+            set
+            {
+                this.acadLinkBase.StyleName = value;
+            }
+        }
+
+        /// <summary>
+        /// Converted the same way as InsertionPoint, with the same two-coordinate PointF.
+        /// </summary>
+        public virtual PointF TextAlignmentPoint
+        {
+            get
+            {
+                return DrawingUtilities.AcadPtToPoint(this.acadLinkBase.TextAlignmentPoint);
+            }
+
+            set
+            {
+                this.acadLinkBase.TextAlignmentPoint = DrawingUtilities.PointToAcadPt(value);
+            }
+        }
+
+        public virtual int TextGenerationFlag
+        {
+            get
+            {
+                return this.acadLinkBase.TextGenerationFlag;
+            }
+
+            set
+            {
+                this.acadLinkBase.TextGenerationFlag = value;
+            }
+        }
+
+        public virtual string TextString
+        {
+            get
+            {
+                return this.acadLinkBase.TextString;
+            }
+
+            set
+            {
+                this.acadLinkBase.TextString = value;
+            }
+        }
+
+        public virtual double Thickness
+        {
+            get
+            {
+                return this.acadLinkBase.Thickness;
+            }
+
+            set
+            {
+                this.acadLinkBase.Thickness = value;
+            }
+        }
+
+        public virtual bool UpsideDown
+        {
+            get
+            {
+                return this.acadLinkBase.UpsideDown;
+            }
+
+            set
+            {
+                this.acadLinkBase.UpsideDown = value;
+            }
+        }
+
+        /// <summary>
+        /// Kept in the wrapper only; setting it has no effect on the drawing object.
+        /// </summary>
+        public virtual AcVerticalAlignment VerticalAlignment { get; set; }
     }
 }

@@ -28,7 +28,7 @@ namespace TestCoreDrawer.AutoCAD.Classes2D
             try
             {
                 double[] centerAcadPt = Interop.DrawingUtilities.PointToAcadPt(centerPoint);
-                acadLinkBase = new AcadArcClass(app.Application.ActiveDocument.ModelSpace.AddArc(centerAcadPt, radius, startAngle, endAngle));
+                acadLinkBase = app.Application.ActiveDocument.ModelSpace.AddArc(centerAcadPt, radius, startAngle, endAngle).acadLinkBase;
                 // Every arc created here goes on the HELPER layer, and Update runs after it so the
                 // drawing shows the change.
                 acadLinkBase.Layer = "HELPER";

@@ -43,7 +43,7 @@ namespace TestCoreDrawer.AutoCAD.Classes2D
                 var Center = DrawingUtilities.PointToAcadPt(centerPoint);
 
                 //link AutoCAD to our instance
-                acadLinkBase = new AcadCircleClass(LinkToAcad.Application.ActiveDocument.ModelSpace.AddCircle(Center, radius));
+                acadLinkBase = LinkToAcad.Application.ActiveDocument.ModelSpace.AddCircle(Center, radius).acadLinkBase;
 
                 //put the circle on the HELPER layer that contains the objects part of the demo
                 acadLinkBase.Layer = "HELPER";
@@ -121,7 +121,7 @@ namespace TestCoreDrawer.AutoCAD.Classes2D
 
             // Each returned AutoCAD object is wrapped so callers work only with AcadCircleClass.
             // An empty result gives an empty list.
-            foreach (var acadCircLinkBase in acadArrayLinkBase)
+            foreach (var acadCircLinkBase in (System.Collections.IEnumerable)acadArrayLinkBase)
             {
                 //convert AutoCAD Circles to AcadCircleClass object types
                 circleClassArray.Add(new AcadCircleClass(acadCircLinkBase));
@@ -144,7 +144,7 @@ namespace TestCoreDrawer.AutoCAD.Classes2D
 
             var circleClassArray = new List<AcadCircleClass>();
 
-            foreach (var acadCircLinkBase in acadArrayLinkBase)
+            foreach (var acadCircLinkBase in (System.Collections.IEnumerable)acadArrayLinkBase)
             {
                 //convert AutoCAD Circles to AcadCircleClass object types
                 circleClassArray.Add(new AcadCircleClass(acadCircLinkBase));
@@ -168,7 +168,7 @@ namespace TestCoreDrawer.AutoCAD.Classes2D
 
             var circleClassArray = new List<AcadCircleClass>();
 
-            foreach (var acadCircLinkBase in acadArrayLinkBase)
+            foreach (var acadCircLinkBase in (System.Collections.IEnumerable)acadArrayLinkBase)
             {
                 //convert AutoCAD Circles to AcadCircleClass object types
                 circleClassArray.Add(new AcadCircleClass(acadCircLinkBase));

@@ -20,7 +20,7 @@ namespace TestCoreDrawer.AutoCAD.Classes2D {
       try {
         double[] startCors12 = Interop.DrawingUtilities.PointToAcadPt(startPoint);
         double[] endCors12 = Interop.DrawingUtilities.PointToAcadPt(endPoint);
-        acadLinkBase = link.Application.ActiveDocument.ModelSpace.AddLine(startCors12, endCors12);
+        acadLinkBase = link.Application.ActiveDocument.ModelSpace.AddLine(startCors12, endCors12).acadLinkBase;
         // The new line goes on the HELPER layer; Update redraws it in the drawing.
         acadLinkBase.Layer = "HELPER";
         acadLinkBase.Update();

@@ -130,6 +130,7 @@ namespace TestCoreDrawer.AutoCAD.Interop
 
 			// This folder is the path for the AutoCAD Common install
 			assemblyFolder = System.IO.Path.Combine(str, @"assembly\GAC_MSIL\Autodesk.AutoCAD.Interop.Common");
+			if (!Directory.Exists(assemblyFolder)) return ((object)acadLinkBase).GetType().Assembly.Location;
 			// Get all the files in the assembly folder
 			string[] files = Directory.GetFiles(assemblyFolder, "*.dll", SearchOption.AllDirectories);
 			// Takes the last file in the listing order; an empty folder throws an index exception,

@@ -22,11 +22,12 @@ namespace TestCoreDrawer.AutoCAD.Interop
         /// <summary>
         /// Setters resolve the value back to the live object through the matching collection
         /// (IndexOf, then Item), so the assigned wrapper must belong to this drawing's collection;
-        /// the same pattern is used by every Active* setter below.
+        /// the same pattern is used by every Active* setter below but ActiveLayer, which finds the
+        /// layer by name.
         /// </summary>
         public virtual AcadDimStyleClass ActiveDimStyle   { get => new AcadDimStyleClass(acadLinkBase.ActiveDimStyle); set => acadLinkBase.ActiveDimStyle = DimStyles.Item(DimStyles.IndexOf(value)); }
 
-        public virtual AcadLayerClass ActiveLayer   { get => new AcadLayerClass(acadLinkBase.ActiveLayer); set => acadLinkBase.ActiveLayer = Layers.Item(Layers.IndexOf(value)); }
+        public virtual AcadLayerClass ActiveLayer   { get => new AcadLayerClass(acadLinkBase.ActiveLayer); set => acadLinkBase.ActiveLayer = acadLinkBase.Layers.Item(value.Name); }
 
         public virtual AcadLayoutClass ActiveLayout   { get => new AcadLayoutClass(acadLinkBase.ActiveLayout); set => acadLinkBase.ActiveLayout = Layouts.Item(Layouts.IndexOf(value)); }
 

@@ -213,6 +213,26 @@ namespace TestCoreDrawer.AutoCAD.Tables
             return new AcadXlineClass(acadLinkBase.AddXline(Point1, Point2));
         }
 
+        public virtual dynamic AddDimAligned(object ExtLine1Point, object ExtLine2Point, object TextPosition)
+        {
+            return acadLinkBase.AddDimAligned(ExtLine1Point, ExtLine2Point, TextPosition);
+        }
+
+        public virtual dynamic AddDimDiametric(object ChordPoint, object FarChordPoint, double LeaderLength)
+        {
+            return acadLinkBase.AddDimDiametric(ChordPoint, FarChordPoint, LeaderLength);
+        }
+
+        public virtual dynamic AddDim3PointAngular(object AngleVertex, object FirstEndPoint, object SecondEndPoint, object TextPoint)
+        {
+            return acadLinkBase.AddDim3PointAngular(AngleVertex, FirstEndPoint, SecondEndPoint, TextPoint);
+        }
+
+        public virtual dynamic AddDimRadial(object Center, object ChordPoint, double LeaderLength)
+        {
+            return acadLinkBase.AddDimRadial(Center, ChordPoint, LeaderLength);
+        }
+
         public virtual void Bind(bool bPrefixName)
         {
             acadLinkBase.Bind(bPrefixName);

@@ -1,4 +1,5 @@
 using System;
+using System.Collections.Generic;
 using TestCoreDrawer.AutoCAD.Enums;
 
 namespace TestCoreDrawer.AutoCAD.Tables
@@ -124,11 +125,13 @@ namespace TestCoreDrawer.AutoCAD.Tables
       
 
         /// <summary>
-        /// The argument is passed through untouched, so its shape must be what the wrapped group
-        /// accepts.
+        /// One wrapper or a list of wrappers is turned into an array of the program's entities;
+        /// anything else is passed through untouched.
         /// </summary>
         public virtual void AppendItems(object Objects)
         {
+            if (Objects is AcadEntityClass one) Objects = new List<AcadEntityClass> { one };
+            if (Objects is List<AcadEntityClass> list) Objects = new AcadEntityArray(list).Entities;
             acadLinkBase.AppendItems(Objects);
             
            

@@ -1,5 +1,4 @@
 using TestCoreDrawer.AutoCAD.Enums;
-using TestCoreDrawerCL.AutoCAD;
 
 namespace TestCoreDrawer.AutoCAD.Tables
 {

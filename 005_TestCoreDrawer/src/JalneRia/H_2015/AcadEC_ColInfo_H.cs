@@ -221,12 +221,12 @@ namespace TestCoreDrawer.JalneRia.H_2015{
         }
 
         /// <summary>
-        /// Wraps an existing bar block without setting the template names and without reading its
-        /// data.
+        /// Wraps an existing bar block without setting the template names and reads its data.
         /// </summary>
         public AcadEC_BAR2015(object acadLinkedVar)
         {
             this.acadLinkBase = acadLinkedVar;
+            this.ReadInformation();
             this.Visible = true;
         }
         /// <summary>

@@ -24,6 +24,10 @@ namespace TestCoreDrawer.JalneRia.H_2015
             base.TemplateClassName = tempClassName;
         }
 
+        public AcadEC_Pier2015(string handle) : base(handle)
+        {
+        }
+
         public void InitTemplateDimensions(bool visible = true)
         {
             base.Visible = visible;

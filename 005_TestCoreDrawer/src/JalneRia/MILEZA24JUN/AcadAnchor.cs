@@ -38,17 +38,13 @@ namespace TestCoreDrawer.JalneRia.MILEZA24JUN
         #endregion
 
         /// <summary>
-        /// The base parameterless constructor inserts the block given in the base tempBlockName,
-        /// not $ANCHOR_GEO or $ANCHOR_DIM.
+        /// The base parameterless constructor inserts the block given by BlockNameOfTemplate.
         /// </summary>
         public AcadAnchor()
         {
         }
 
-        /// <summary>
-        /// Ignores InsertionPoint and falls back to the base parameterless constructor.
-        /// </summary>
-        public AcadAnchor(System.Drawing.PointF InsertionPoint)
+        public AcadAnchor(System.Drawing.PointF InsertionPoint) : base(InsertionPoint)
         {
 
         }

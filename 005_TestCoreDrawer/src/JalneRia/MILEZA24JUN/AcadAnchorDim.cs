@@ -4,10 +4,8 @@ namespace TestCoreDrawer.JalneRia.MILEZA24JUN
     {
         #region PARAMETERS
 
-        /// <summary>
-        /// Private and never assigned to TemplateBlockName.
-        /// </summary>
         private const string tempBlockName = "$ANCHOR_DIM";
+        protected override string BlockNameOfTemplate => tempBlockName;
         private const string tempClassName = "AcadAnchorDim";
 
         #endregion
@@ -19,9 +17,6 @@ namespace TestCoreDrawer.JalneRia.MILEZA24JUN
         {
         }
 
-        /// <summary>
-        /// The point is passed on, but the base constructor drops it.
-        /// </summary>
         public AcadAnchorDim(System.Drawing.PointF InsertionPoint) : base(InsertionPoint)
         {
 

@@ -4,10 +4,8 @@ namespace TestCoreDrawer.JalneRia.MILEZA24JUN
     {
         #region PARAMETERS
 
-        /// <summary>
-        /// Private and never assigned to TemplateBlockName.
-        /// </summary>
         private const string tempBlockName = "$ANCHOR_GEO";
+        protected override string BlockNameOfTemplate => tempBlockName;
         private const string tempClassName = "AcadAnchorGeo";
 
         #endregion
@@ -20,9 +18,6 @@ namespace TestCoreDrawer.JalneRia.MILEZA24JUN
 
         }
 
-        /// <summary>
-        /// The point is passed on, but the base constructor drops it.
-        /// </summary>
         public AcadAnchorGeo(System.Drawing.PointF InsertionPoint) : base(InsertionPoint)
         {
 

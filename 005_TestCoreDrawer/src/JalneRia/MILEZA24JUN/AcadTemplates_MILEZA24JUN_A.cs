@@ -10,17 +10,19 @@ namespace TestCoreDrawer.JalneRia.MILEZA24JUN
         protected const string tempFileLibrary = "MILEZA24JUN_A";
         protected const string tempTypeAcDb = "AcDbAcadTemplates_MILEZA24JUN_A";
         /// <summary>
-        /// The block name is the empty string, and it is the one these constructors insert.
+        /// The block name is the empty string; derived templates give theirs through
+        /// BlockNameOfTemplate, the one these constructors insert.
         /// </summary>
         protected const string tempBlockName = "";
         protected const string tempClassName = "";
+        protected virtual string BlockNameOfTemplate => tempBlockName;
         #endregion
 
 
         public AcadTemplates_MILEZA24JUN_A()
         {
             TemplateFileName = tempFileLibrary;
-            TemplateBlockName = tempBlockName;
+            TemplateBlockName = BlockNameOfTemplate;
             TemplateAcDbType = tempTypeAcDb;
             TemplateClassName = tempClassName;
             Init_NewInstanceOfTemplate();
@@ -32,7 +34,7 @@ namespace TestCoreDrawer.JalneRia.MILEZA24JUN
         public AcadTemplates_MILEZA24JUN_A(System.Drawing.PointF InsertionPoint)
         {
             TemplateFileName = tempFileLibrary;
-            TemplateBlockName = tempBlockName;
+            TemplateBlockName = BlockNameOfTemplate;
             TemplateAcDbType = tempTypeAcDb;
             TemplateClassName = tempClassName;
             this.TemplateInsertionPoint = InsertionPoint;

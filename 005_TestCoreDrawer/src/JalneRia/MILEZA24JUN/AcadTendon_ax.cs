@@ -17,11 +17,8 @@ namespace TestCoreDrawer.JalneRia.MILEZA24JUN{
 		public AcadTendon()
 		{					
 		}
-		/// <summary>
-		/// The insertion point is not passed to the base here, so the two derived constructors that
-		/// forward it to this one also lose it.
-		/// </summary>
 		public AcadTendon(PointF InsertionPoint)
+			: base (InsertionPoint)
 		{
 		}
 		// EMPTUST POTENTIAL OBJECT
@@ -48,6 +45,7 @@ namespace TestCoreDrawer.JalneRia.MILEZA24JUN{
     {
         // Static Vars
         private const string tempBlockName = "$TendonDimension";
+        protected override string BlockNameOfTemplate => tempBlockName;
 		private const string tempClassName = "AcadTendonDim";
 		
 		
@@ -68,6 +66,7 @@ namespace TestCoreDrawer.JalneRia.MILEZA24JUN{
     {
         // Static Vars
         private const string tempBlockName = "$TendonGeometry";
+        protected override string BlockNameOfTemplate => tempBlockName;
 		private const string tempClassName = "AcadTendonGeo";
 		
 		
@@ -210,6 +209,7 @@ namespace TestCoreDrawer.JalneRia.MILEZA24JUN{
         // Static Vars
         private const string tempTypeAcDb = "AcDbAnchors";
         private const string tempBlockName = "$ANCHOR_GEO";
+        protected override string BlockNameOfTemplate => tempBlockName;
         private const string tempClassName = "AnchorBPR";
 		
 		public AnchorBPR()
@@ -247,6 +247,7 @@ namespace TestCoreDrawer.JalneRia.MILEZA24JUN{
     {
         // Static Vars
         private const string tempBlockName = "$ANCHOR_DIM";
+        protected override string BlockNameOfTemplate => tempBlockName;
         private const string tempClassName = "AnchorBPR_DIM";
 		
 		
@@ -267,6 +268,7 @@ namespace TestCoreDrawer.JalneRia.MILEZA24JUN{
     {
         // Static Vars
         private const string tempBlockName = "$ANCHOR_GEO";
+        protected override string BlockNameOfTemplate => tempBlockName;
         private const string tempClassName = "AnchorBPR_GEO";
 		
 		

@@ -1,7 +1,7 @@
-using BeldaRex.AutoCAD.AbstractClasses;
-using BeldaRex.AutoCAD.Enums;
+using TestCoreDrawer.AutoCAD.AbstractClasses;
+using TestCoreDrawer.AutoCAD.Enums;
 
-namespace BeldaRex.AutoCAD.Tables
+namespace TestCoreDrawer.AutoCAD.Tables
 {
 	/// <summary>
 	/// структура свойств слоя
@@ -79,7 +79,7 @@ namespace BeldaRex.AutoCAD.Tables
 		/// <summary>
 		/// создать слой с заданными параметрами
 		/// </summary>
-		public virtual AcadLayerClass Add2(string name, AcColor color, string linetype, BeldaRex.AutoCAD.Enums.ACAD_LWEIGHT lineweight)
+		public virtual AcadLayerClass Add2(string name, AcColor color, string linetype, TestCoreDrawer.AutoCAD.Enums.ACAD_LWEIGHT lineweight)
 		{
 			// Colour, line type and weight are assigned to the wrapper after the layer is created.
 			var alc = new AcadLayerClass(Add1(name))

@@ -1,6 +1,6 @@
-using BeldaRex.AutoCAD.AbstractClasses;
+using TestCoreDrawer.AutoCAD.AbstractClasses;
 
-namespace BeldaRex.AutoCAD.Tables
+namespace TestCoreDrawer.AutoCAD.Tables
 {
     /// <summary>
     /// Wraps a late-bound material object, and each member is resolved at run time through dynamic

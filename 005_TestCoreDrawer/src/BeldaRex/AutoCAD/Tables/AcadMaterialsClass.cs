@@ -1,6 +1,6 @@
-using BeldaRex.AutoCAD.AbstractClasses;
+using TestCoreDrawer.AutoCAD.AbstractClasses;
 
-namespace BeldaRex.AutoCAD.Tables
+namespace TestCoreDrawer.AutoCAD.Tables
 {
     /// <summary>
     /// Collection of materials whose items are typed as AcadMaterialClass by the generic base.

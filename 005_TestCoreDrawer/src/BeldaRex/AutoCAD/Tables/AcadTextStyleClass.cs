@@ -1,5 +1,5 @@
-using BeldaRex.AutoCAD.AbstractClasses;
-namespace BeldaRex.AutoCAD.Tables
+using TestCoreDrawer.AutoCAD.AbstractClasses;
+namespace TestCoreDrawer.AutoCAD.Tables
 {
     public class AcadTextStyleClass : AcadEntityClass
     {

@@ -1,6 +1,6 @@
-using BeldaRex.AutoCAD.AbstractClasses;
+using TestCoreDrawer.AutoCAD.AbstractClasses;
 
-namespace BeldaRex.AutoCAD.Tables
+namespace TestCoreDrawer.AutoCAD.Tables
 {
     /// <summary>
     /// Collection of text styles whose items are typed as AcadTextStyleClass.

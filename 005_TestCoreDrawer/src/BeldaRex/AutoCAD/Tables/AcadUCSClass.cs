@@ -1,6 +1,6 @@
-using BeldaRex.AutoCAD.AbstractClasses;
+using TestCoreDrawer.AutoCAD.AbstractClasses;
 
-namespace BeldaRex.AutoCAD.Tables
+namespace TestCoreDrawer.AutoCAD.Tables
 {
     /// <summary>
     /// Wraps a user coordinate system object and holds only the late-bound reference.

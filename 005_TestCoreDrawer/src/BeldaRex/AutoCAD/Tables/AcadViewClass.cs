@@ -1,4 +1,4 @@
-namespace BeldaRex.AutoCAD.Tables
+namespace TestCoreDrawer.AutoCAD.Tables
 {
     /// <summary>
     /// Wraps one named view reached through late-bound COM; every member forwards straight to the

@@ -1,0 +1,10 @@
+namespace TestCoreDrawer.AutoCAD.Classes2D
+{
+    public class AcadPolylineClass : AcadEntityClass
+    {
+        public AcadPolylineClass(object acadLinkedVar)
+        {
+            acadLinkBase = acadLinkedVar;
+        }
+    }
+}
