@@ -1515,7 +1515,7 @@ public class StruturalBeam : MonoBehaviour
 
     public void Save()
     {
-
+        File.WriteAllText("Save.JZ", Json.SerializeToString(Detailing.Data_Static));
     }
     public double p1Test = 6;
     public double p3Test = 13;
