@@ -123,22 +123,34 @@ namespace AnalysisProgram
             return s != null ? s.Name : Stories.Count > 0 ? Stories.Last().Name : "Base";
         }
 
-        public int AddFrame(double xi, double yi, double zi, double xj, double yj, double zj, ref string name, string propName)
+        /// <summary>"" or "Default" takes the default section (the first one, or none in a model without sections), "None" none; any other name must exist.</summary>
+        public int AddFrame(double xi, double yi, double zi, double xj, double yj, double zj, ref string name, string propName, string userName)
         {
-            if (string.IsNullOrEmpty(name) || Frm(name) != null) name = NextName(Frames.Select(f => f.Name));
+            if (string.IsNullOrEmpty(propName) || propName == "Default") propName = FrameSections.Count > 0 ? FrameSections[0].Name : "None";
+            else if (propName != "None" && FSec(propName) == null) return 1;
+            if (!string.IsNullOrEmpty(userName) && Frm(userName) != null) return 1;
+            name = !string.IsNullOrEmpty(userName) ? userName : NextName(Frames.Select(f => f.Name));
             var f = new Frame { Name = name, Label = name, Story = StoryAt(Math.Max(zi, zj)), GUID = Guid.NewGuid().ToString(), Point1 = PointAt(xi, yi, zi), Point2 = PointAt(xj, yj, zj), Section = propName };
             f.Orientation = xi == xj && yi == yj ? "Column" : zi == zj ? "Beam" : "Brace";
             Frames.Add(f);
             return Save();
         }
 
-        public int AddArea(int n, double[] x, double[] y, double[] z, ref string name, string propName)
+        /// <summary>Orientation by geometry: all points at one Z → Floor, a plane holding the vertical → Wall, else Other.</summary>
+        public int AddArea(int n, double[] x, double[] y, double[] z, ref string name, string propName, string userName)
         {
-            if (n < 3 || x.Length < n || y.Length < n || z.Length < n) return 1;
-            if (string.IsNullOrEmpty(name) || Ar(name) != null) name = NextName(Areas.Select(a => a.Name));
+            if (n < 3 || x == null || y == null || z == null || x.Length < n || y.Length < n || z.Length < n) return 1;
+            if (!string.IsNullOrEmpty(userName) && Ar(userName) != null) return 1;
+            name = !string.IsNullOrEmpty(userName) ? userName : NextName(Areas.Select(a => a.Name));
             var points = Enumerable.Range(0, n).Select(i => PointAt(x[i], y[i], z[i])).ToArray();
-            var sec = ASec(propName);
-            Areas.Add(new Area { Name = name, Label = name, Story = StoryAt(z.Take(n).Max()), GUID = Guid.NewGuid().ToString(), Section = propName, Points = points, Orientation = sec != null && sec.Kind == "Wall" ? "Wall" : "Floor" });
+            // Normal of the plane through the points (Newell's method): horizontal normal → vertical area.
+            double nx = 0, ny = 0, nz = 0;
+            for (int i = 0, j = 1; i < n; i++, j = (i + 1) % n)
+            {
+                nx += (y[i] - y[j]) * (z[i] + z[j]); ny += (z[i] - z[j]) * (x[i] + x[j]); nz += (x[i] - x[j]) * (y[i] + y[j]);
+            }
+            var orientation = z.Take(n).All(v => Math.Abs(v - z[0]) < 1e-9) ? "Floor" : Math.Abs(nz) < 1e-9 * Math.Sqrt(nx * nx + ny * ny + nz * nz) ? "Wall" : "Other";
+            Areas.Add(new Area { Name = name, Label = name, Story = StoryAt(z.Take(n).Max()), GUID = Guid.NewGuid().ToString(), Section = propName, Points = points, Orientation = orientation });
             return Save();
         }
 

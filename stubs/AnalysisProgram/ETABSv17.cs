@@ -170,8 +170,7 @@ namespace ETABSv17
         // cFrameObj
         int cFrameObj.AddByCoord(double xi, double yi, double zi, double xj, double yj, double zj, ref string Name, string PropName, string UserName, string CSys)
         {
-            if (!string.IsNullOrEmpty(UserName)) Name = UserName;
-            return m.AddFrame(xi, yi, zi, xj, yj, zj, ref Name, PropName);
+            return m.AddFrame(xi, yi, zi, xj, yj, zj, ref Name, PropName, UserName);
         }
         public int GetAllFrames(ref int NumberNames, ref string[] MyName, ref string[] PropName, ref string[] StoryName, ref string[] PointName1, ref string[] PointName2,
             ref double[] Point1X, ref double[] Point1Y, ref double[] Point1Z, ref double[] Point2X, ref double[] Point2Y, ref double[] Point2Z, ref double[] Angle,
@@ -230,8 +229,7 @@ namespace ETABSv17
         // cAreaObj
         int cAreaObj.AddByCoord(int NumberPoints, ref double[] X, ref double[] Y, ref double[] Z, ref string Name, string PropName, string UserName, string CSys)
         {
-            if (!string.IsNullOrEmpty(UserName)) Name = UserName;
-            return m.AddArea(NumberPoints, X, Y, Z, ref Name, PropName);
+            return m.AddArea(NumberPoints, X, Y, Z, ref Name, PropName, UserName);
         }
         public int GetAllAreas(ref int NumberNames, ref string[] MyName, ref eAreaDesignOrientation[] DesignOrientation, ref int NumberBoundaryPts, ref int[] PointDelimiter,
             ref string[] PointNames, ref double[] PointX, ref double[] PointY, ref double[] PointZ)

@@ -116,8 +116,7 @@ namespace SAP2000v1
         }
         public int AddByCoord(double xi, double yi, double zi, double xj, double yj, double zj, ref string Name, string PropName = "Default", string UserName = "", string CSys = "Global")
         {
-            if (!string.IsNullOrEmpty(UserName)) Name = UserName;
-            return m.AddFrame(xi, yi, zi, xj, yj, zj, ref Name, PropName);
+            return m.AddFrame(xi, yi, zi, xj, yj, zj, ref Name, PropName, UserName);
         }
         public int AddQuick(ref string Name, eMatType MatType, eMatTypeSteel SteelType = 0, eMatTypeConcrete ConcreteType = 0, eMatTypeAluminum AluminumType = 0,
             eMatTypeColdFormed ColdFormedType = 0, eMatTypeRebar RebarType = 0, eMatTypeTendon TendonType = 0, string UserName = "")

@@ -39,15 +39,7 @@ Public Class FormJobTests
         Click(f, "BT_LINK_TO_ETABS")
         Assert.Equal(Color.GreenYellow, Find(Of Button)(f, "BT_LINK_TO_ETABS").BackColor)
 
-        Dim oapi As ETABSv17.cOAPI = Nothing, model As ETABSv17.cSapModel = Nothing
-        CLASS_MILEZA_LINKS_X.tryToLinkTo_ZENLELIX_ETABS(True, oapi, model)
-        Dim r As New cRead_ETABSV17(model)
-        r.fill_dictionaries_of_materials()
-        r.fill_dictionaries_of_frames()
-        r.fill_dictionaries_of_Shells()
-        r.fill_dictionaries_of_modelPoints()
-        r.fill_dictionaries_of_modelFrames()
-        r.fill_dictionaries_of_model_floors_and_walls()
+        Dim r = FilledReader(Linked())
         Assert.Equal({"A630", "C25", "S275"}, r.dic_Materials.Keys)
         Assert.Equal({"C40X40", "CHS", "None", "V30X60"}, r.dic_Frame.Keys)
         Assert.Equal({"LOSA20", "None"}, r.dic_Floor.Keys)

@@ -37,6 +37,37 @@ Public MustInherit Class HostTest
         Return CType(Assert.Single(Bim()("Parts")), JObject)
     End Function
 
+    ''' <summary>Starts the BIM model from stubs/BimProgram/models/&lt;name&gt;.json.</summary>
+    Protected Sub UseBim(name As String)
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "models", name & ".json"), BimFile)
+    End Sub
+
+    ''' <summary>Changes the analysis model file before the program links to it.</summary>
+    Protected Sub EditAnalysis(change As Action(Of JObject))
+        Dim model = Analysis()
+        change(model)
+        File.WriteAllText(AnalysisFile, model.ToString())
+    End Sub
+
+    ''' <summary>The analysis model, linked as LINK ETABS does.</summary>
+    Protected Shared Function Linked() As ETABSv17.cSapModel
+        Dim oapi As ETABSv17.cOAPI = Nothing, model As ETABSv17.cSapModel = Nothing
+        OBRAVEL.MILEZA.BIMLINK.LINKS.CLASS_MILEZA_LINKS_X.tryToLinkTo_ZENLELIX_ETABS(True, oapi, model)
+        Return model
+    End Function
+
+    ''' <summary>A reader of the linked model with all its dictionaries filled.</summary>
+    Protected Shared Function FilledReader(model As ETABSv17.cSapModel) As OBRAVEL.MILEZA.BIMLINK.READERS.cRead_ETABSV17
+        Dim r As New OBRAVEL.MILEZA.BIMLINK.READERS.cRead_ETABSV17(model)
+        r.fill_dictionaries_of_materials()
+        r.fill_dictionaries_of_frames()
+        r.fill_dictionaries_of_Shells()
+        r.fill_dictionaries_of_modelPoints()
+        r.fill_dictionaries_of_modelFrames()
+        r.fill_dictionaries_of_model_floors_and_walls()
+        Return r
+    End Function
+
     Protected Function Shown(Of T As {Form, New})() As T
         Dim f As New T()
         forms.Add(f)

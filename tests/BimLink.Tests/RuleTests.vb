@@ -1,6 +1,5 @@
 Imports System.IO
 Imports OBRAVEL.MILEZA.BIMLINK.INFO_STRUCTURES
-Imports OBRAVEL.MILEZA.BIMLINK.LINKS
 Imports OBRAVEL.MILEZA.BIMLINK.READERS
 Imports OBRAVEL.MILEZA.BIMLINK.TOOLS
 Imports ETABSv17
@@ -26,6 +25,7 @@ Public Class RuleTests
     Public Sub ProfileStringPerSectionType(type As eFramePropType, t3 As Double, t2 As Double, tf As Double, tw As Double, t2b As Double, tfb As Double, expected As String)
         Dim s As New sInfo_Section_Frame With {.EFramePropType = type, .T3 = t3, .T2 = t2, .TF = tf, .TW = tw, .T2B = t2b, .TfB = tfb}
         Assert.Equal(expected, cTools_ETABSV17.Get_ProfileString_tekla(s))
+        Assert.Equal(expected, ZENLELIX.CLASS_ETABS_TO_MILEZA.Get_ProfileString_ETABS(s, ""))
     End Sub
 
     <Fact>
@@ -69,9 +69,7 @@ Public Class RuleTests
         model("Selection") = JArray.FromObject({New With {.Type = 2, .Name = "D1"}, New With {.Type = 5, .Name = "F1"},
                                                 New With {.Type = 5, .Name = "W1"}, New With {.Type = 1, .Name = "1"}})
         File.WriteAllText(AnalysisFile, model.ToString())
-        Dim oapi As cOAPI = Nothing, sap As cSapModel = Nothing
-        CLASS_MILEZA_LINKS_X.tryToLinkTo_ZENLELIX_ETABS(True, oapi, sap)
-        Dim r As New cRead_ETABSV17(sap)
+        Dim r As New cRead_ETABSV17(Linked())
         Assert.Equal({"D1"}, r.Get_SDB_Model_Braces_From_Selector().elementsname)
         Assert.Empty(r.Get_SDB_Model_Colmns_From_Selector().elementsname)
         Assert.Empty(r.Get_SDB_Model__Beams_From_Selector().elementsname)

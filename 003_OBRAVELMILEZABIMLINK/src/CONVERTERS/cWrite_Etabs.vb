@@ -142,10 +142,10 @@ Namespace CONVERTERS
             Dim symType As Integer = -1
             callresult = csimodel.PropMaterial.GetTypeOAPI(info.matnameframe, info.matTypeFrame, symType)
             callresult = csimodel.PropFrame.GetTypeRebar(info.Name, info.TypeRebar)
-            ' Proceeds only when the section type equals enum value 63, GetTypeRebar reported 2
-            ' and the material is concrete. In every other case the function returns -1 and the
-            ' model is left unchanged.
-            If CType(63, eFramePropType) = info.framePropType And 2 = info.TypeRebar And eMatType.Concrete = info.matTypeFrame Then
+            ' Proceeds only when the section is rectangular, GetTypeRebar reported 2 and the
+            ' material is concrete. In every other case the function returns -1 and the model is
+            ' left unchanged.
+            If eFramePropType.Rectangular = info.framePropType And 2 = info.TypeRebar And eMatType.Concrete = info.matTypeFrame Then
                 Try
 
                     callresult = csimodel.PropFrame.SetRebarBeam(info.Name, info.MatPropLong, info.MatPropConfine, info.CoverTop, info.CoverBot, info.TopLeftArea, info.TopRightArea, info.BotLeftArea, info.BotRightArea)

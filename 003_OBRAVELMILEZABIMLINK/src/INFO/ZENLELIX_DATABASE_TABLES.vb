@@ -70,6 +70,7 @@ Namespace INFO
                     )
 
             For iNAMES As Integer = 0 To _getareas_filter_by_frametype.numberofnames - 1 Step 1
+                _getareas_filter_by_frametype.areaTypeCollection = ETABSv17.eAreaDesignOrientation.Other
                 ' The result's areaTypeCollection is scratch space here. After the loop it holds
                 ' the orientation read last, not the filter value.
                 ret = csimodel.AreaObj.GetDesignOrientation(
@@ -114,6 +115,7 @@ Namespace INFO
                     )
 
             For iNAMES As Integer = 0 To _getareas_filter_by_frametype.numberofnames - 1 Step 1
+                _getareas_filter_by_frametype.areaTypeCollection = ETABSv17.eAreaDesignOrientation.Other
                 ret = csimodel.AreaObj.GetDesignOrientation(
                     _getareas_filter_by_frametype.elementsname(iNAMES),
                     _getareas_filter_by_frametype.areaTypeCollection)
@@ -311,7 +313,7 @@ Namespace INFO
             ret = -1
 
             For iNAMES As Integer = 0 To Me.numberofnames - 1 Step 1
-                If Equals(i_frame_type, Me.elementstype(iNAMES)) Then
+                If i_frame_type = Me.elementstype(iNAMES) Then
                     _COL_OUT_STR.Add(Me.elementsname(iNAMES))
                     _COL_OUT_INT.Add(Me.elementstype(iNAMES))
                 End If

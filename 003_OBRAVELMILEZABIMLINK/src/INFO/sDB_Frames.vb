@@ -54,6 +54,7 @@ Public Structure sDB_Frames
         ret = csimodel.SelectObj.GetSelected(sFrame.numberofnames, sFrame.elementstype, sFrame.elementsname)
         Dim j As eFrameDesignOrientation
         For actualind = 0 To sFrame.numberofnames - 1
+            sFrame.frameTypeCollection = eFrameDesignOrientation.Other
             ' Each call overwrites sFrame.frameTypeCollection with that member's orientation,
             ' which is then compared against this instance's filter value set above.
             ret = csimodel.FrameObj.GetDesignOrientation(sFrame.elementsname(actualind), sFrame.frameTypeCollection)
@@ -85,6 +86,7 @@ Public Structure sDB_Frames
         ret = csimodel.SelectObj.GetSelected(sFrame.numberofnames, sFrame.elementstype, sFrame.elementsname)
         Dim j As eFrameDesignOrientation
         For actualind = 0 To sFrame.numberofnames - 1
+            sFrame.frameTypeCollection = eFrameDesignOrientation.Other
             ret = csimodel.FrameObj.GetDesignOrientation(sFrame.elementsname(actualind), sFrame.frameTypeCollection)
             If Equals(sFrame.frameTypeCollection, frameTypeCollection) Then
                 lelementsname.Add(sFrame.elementsname(actualind))
@@ -110,6 +112,7 @@ Public Structure sDB_Frames
         ret = csimodel.SelectObj.GetSelected(sFrame.numberofnames, sFrame.elementstype, sFrame.elementsname)
         Dim j As eFrameDesignOrientation
         For actualind = 0 To sFrame.numberofnames - 1
+            sFrame.frameTypeCollection = eFrameDesignOrientation.Other
             ret = csimodel.FrameObj.GetDesignOrientation(sFrame.elementsname(actualind), sFrame.frameTypeCollection)
             If Equals(sFrame.frameTypeCollection, frameTypeCollection) Then
                 lelementsname.Add(sFrame.elementsname(actualind))

@@ -114,7 +114,7 @@ Namespace INFO_STRUCTURES
             Dim arrayProfile() As String
 
             Profile_string = profile
-            arrayProfile = System.Text.RegularExpressions.Regex.Split(Profile_string, "\d+")
+            arrayProfile = System.Text.RegularExpressions.Regex.Split(Profile_string, "[^\d.]+")
             ' FACTOR scales only the height; the thickness is always scaled by 0.1.
             profileMileza.H = arrayProfile(0) * 0.1 * FACTOR
             profileMileza.Tw = arrayProfile(1) * 0.1

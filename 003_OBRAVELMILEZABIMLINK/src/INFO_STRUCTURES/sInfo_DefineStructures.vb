@@ -41,6 +41,7 @@ Namespace INFO_STRUCTURES
                 Return Points(0)
             End Get
             Set(value As sInfo_Point)
+                If Points Is Nothing Then Points = New sInfo_Point(1) {}
                 Points(0) = value
             End Set
         End Property
@@ -50,6 +51,7 @@ Namespace INFO_STRUCTURES
                 Return Points(1)
             End Get
             Set(value As sInfo_Point)
+                If Points Is Nothing Then Points = New sInfo_Point(1) {}
                 Points(1) = value
             End Set
         End Property
@@ -184,7 +186,7 @@ Namespace INFO_STRUCTURES
             Dim productprofile_split = teklaBeam.Profile.ProfileString
             ' The section name below is built from the second piece of this split. A profile
             ' string that gives fewer than two pieces throws there.
-            Dim splitWithCharacter() = System.Text.RegularExpressions.Regex.Split(productprofile_split, "\d+")
+            Dim splitWithCharacter() = System.Text.RegularExpressions.Regex.Split(productprofile_split, "[^\d.]+")
             For Each str As String In splitWithCharacter
                 Console.WriteLine(str)
             Next

@@ -468,6 +468,7 @@ Namespace READERS
                     AreaWalls.X = Points_X.ToArray
                     AreaWalls.Y = Points_Y.ToArray
                     AreaWalls.Z = Points_Z.ToArray
+                    AreaWalls.numberofpoints = pointsname.Count
                     L_AreaWall.Add(AreaWalls)
                 End If
                 ' This must stay outside the Floor/Wall branches so that skipped areas still

@@ -92,6 +92,9 @@ Namespace WRITERS
             mywall.CastUnitType = myareainfo.CastUnitType()
             mywall.Class = myareainfo.SectionProperty.color.ToString
 
+                ' The Identifier GUID is only assigned by Insert, and only parts in the model keep
+                ' user properties, so the tags come after Insert.
+                mywall.Insert()
                 mywall.SetUserProperty("ID_SOFT", "MILEZA-BIM-LINK")
                 mywall.SetUserProperty("ID_DVLPR", "ALEX MORGAN")
                 mywall.SetUserProperty("ID_ZENLELIX", "ETABSV17")

@@ -141,7 +141,7 @@ Namespace READERS.ZENLELIX
                 ret = csimodel.AreaObj.GetLabelFromName(area.Name, area.Label, area.Story)
                 ret = csimodel.AreaObj.GetDesignOrientation(area.Name, area.AreaDesignOrientation)
                 area.listPoints = CLASS_ETABS_TO_MILEZA.Get_Info_Points_SHELL(csimodel, area.Name)
-                area.SectionProperty = CLASS_ETABS_TO_MILEZA.Get_Info_Section_Slab(csimodel, area.Name)
+                area.SectionProperty = CLASS_ETABS_TO_MILEZA.Get_Info_Section_Slab(csimodel, area.Section)
                 areaobject.Add(area)
             Next
             Return areaobject
@@ -168,8 +168,9 @@ Namespace READERS.ZENLELIX
             Dim ret As Integer = -1
             Dim area As INFO_STRUCTURES.sInfo_AreaWalls = New INFO_STRUCTURES.sInfo_AreaWalls
             area.Name = wallname
+            ret = csimodel.AreaObj.GetProperty(area.Name, area.section)
             area.Points = CLASS_ETABS_TO_MILEZA.Get_Info_Points_SHELL(csimodel, wallname).ToArray
-            area.SectionProperty = CLASS_ETABS_TO_MILEZA.Get_Info_Section_Wall(csimodel, wallname)
+            area.SectionProperty = CLASS_ETABS_TO_MILEZA.Get_Info_Section_Wall(csimodel, area.section)
 
             Return area
         End Function
@@ -223,12 +224,24 @@ Namespace READERS.ZENLELIX
             Next
             Return NameList
         End Function
+        ''' <summary>
+        ''' Replaces each selected item's object type code by the area's design orientation, and
+        ''' by 0, which is no orientation, for items that are not areas (code 5).
+        ''' </summary>
+        Private Shared Sub To_AreaDesignOrientations(csimodel As ETABSv17.cSapModel, selected_area As INFO.sDB_Areas)
+            For i As Integer = 0 To selected_area.numberofnames - 1
+                Dim orientation As ETABSv17.eAreaDesignOrientation = 0
+                If selected_area.elementstype(i) = 5 Then csimodel.AreaObj.GetDesignOrientation(selected_area.elementsname(i), orientation)
+                selected_area.elementstype(i) = orientation
+            Next
+        End Sub
         Public Shared Function Test_Select_WALLS(csimodel As ETABSv17.cSapModel) As INFO.sDB_Areas
             Dim ret As Integer = -1
             Dim selected_area As INFO.sDB_Areas = New INFO.sDB_Areas
             ' The selection is written straight into the fields of selected_area before it is
             ' filtered by design orientation.
             ret = csimodel.SelectObj.GetSelected(selected_area.numberofnames, selected_area.elementstype, selected_area.elementsname)
+            To_AreaDesignOrientations(csimodel, selected_area)
             selected_area = selected_area.get_areas_filter_by_AreaDesignOrientation(ETABSv17.eAreaDesignOrientation.Wall)
             Return selected_area
         End Function
@@ -236,6 +249,7 @@ Namespace READERS.ZENLELIX
             Dim ret As Integer = -1
             Dim selected_area As INFO.sDB_Areas = New INFO.sDB_Areas
             ret = csimodel.SelectObj.GetSelected(selected_area.numberofnames, selected_area.elementstype, selected_area.elementsname)
+            To_AreaDesignOrientations(csimodel, selected_area)
             selected_area = selected_area.get_areas_filter_by_AreaDesignOrientation(ETABSv17.eAreaDesignOrientation.Floor)
             Return selected_area
         End Function
@@ -244,6 +258,7 @@ Namespace READERS.ZENLELIX
             Dim ret As Integer = -1
             Dim selected_area As INFO.sDB_Areas = New INFO.sDB_Areas
             ret = csimodel.SelectObj.GetSelected(selected_area.numberofnames, selected_area.elementstype, selected_area.elementsname)
+            To_AreaDesignOrientations(csimodel, selected_area)
             selected_area = selected_area.get_areas_filter_by_AreaDesignOrientation(ETABSv17.eAreaDesignOrientation.Null)
             Return selected_area
         End Function
