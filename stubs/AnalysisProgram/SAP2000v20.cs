@@ -5,13 +5,8 @@ using AnalysisProgram;
 
 namespace SAP2000v20
 {
-    public enum eFramePropType
-    {
-        I = 1, Channel, T, Angle, DblAngle, Box, Pipe, Rectangular, Circle, General, DbChannel, Auto, SD, Variable, Joist, Bridge,
-        Cold_C, Cold_2C, Cold_Z, Cold_L, Cold_2L, Cold_Hat, BuiltupICoverplate, PCCGirderI, PCCGirderU, BuiltupIHybrid, BuiltupUHybrid,
-        Concrete_L, FilledTube, FilledPipe, EncasedRectangle, EncasedCircle, BucklingRestrainedBrace, CoreBrace_BRB, ConcreteTee,
-        ConcreteBox, ConcretePipe, ConcreteCross, SteelPlate, SteelRod
-    }
+    /// <summary>Used as a type only: the project names none of its values.</summary>
+    public enum eFramePropType { }
 
     public interface cHelper { cOAPI GetObject(string typeName); }
     public interface cOAPI { cSapModel SapModel { get; } }

@@ -32,10 +32,6 @@ Public Class AnalysisJobTests
         Return Analysis()("FrameSections").Single(Function(s) CStr(s("Name")) = name)
     End Function
 
-    Private Function AddedAreas() As List(Of JToken)
-        Return Analysis()("Areas").Skip(2).ToList()
-    End Function
-
     ''' <summary>The new objects of J15: a frame on C1's ends, a floor on F1's points and a wall on W1's.</summary>
     Private Sub AssertInsertedCopies()
         Dim model = Analysis()

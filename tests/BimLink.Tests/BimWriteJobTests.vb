@@ -159,7 +159,6 @@ Public Class BimWriteJobTests
         Assert.Equal({"30000063", "EC_REBAR_START_4D12_e6c15", "1"}, {CStr(b("Number")), CStr(b("File")), CStr(b("Input")(0)("Object"))})
         Assert.Empty(b("Attributes"))
 
-        IO.File.Delete(BimFile)
         UseBim("one-column")
         Assert.Equal(0, R.TEKLA_REINFORCEMENT_COLUMN_RECTANGULAR(New Model()))
         Dim c = Assert.Single(Components())
@@ -174,7 +173,6 @@ Public Class BimWriteJobTests
         Dim s = Assert.Single(Components())
         Assert.Equal({"30000018", "standard", "150", "0", "12", "B500"}, {CStr(s("Number")), CStr(s("File")), Attr(s, "MainSpacing"), Attr(s, "BottomPrimaryBarType"), Attr(s, "MeshSize"), Attr(s, "MeshGrade")})
 
-        IO.File.Delete(BimFile)
         UseBim("two-slabs")
         Assert.Equal(-1, R.TEKLA_REINFORCEMENT_n_SLAB(New Model()))
         Dim byProfile As New Dictionary(Of String, STeklaComponent18) From {
@@ -194,14 +192,12 @@ Public Class BimWriteJobTests
         Assert.Equal(0, CLASS_REBAR_BEAM_RECTANGULAR_STIRRUP.APPLY_REBAR_(New Model()))
         AssertStirrup(Assert.Single(Components()), 1)
 
-        IO.File.Delete(BimFile)
         UseBim("one-column")
         Assert.Equal(-1, CLASS_REBAR_COLUMN_CIRCULAR.APPLY_REBAR_(New Model()))
         Assert.Equal(-1, CLASS_REBAR_COLUMN_RECTANGULAR.APPLY_REBAR_(New Model()))
         Assert.Equal({"30000082 EC_600X600_BASE", "30000083 EC_600X600_BASE"}, Components().Select(Function(c) $"{c("Number")} {c("File")}"))
         Assert.All(Components(), Sub(c) Assert.True(c("Attributes").Count() > 10))
 
-        IO.File.Delete(BimFile)
         UseBim("one-slab")
         Assert.Equal(-1, CLASS_REBAR_SLAB_MESH_2X2.APPLY_REBAR_(New Model()))
         Assert.Equal(-1, CLASS_REBAR_SLAB_MESH_2X2_BY_DICTIONARY.APPLY_REBAR_(New Model(), New Dictionary(Of String, STeklaComponent18)))

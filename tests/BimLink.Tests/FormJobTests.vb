@@ -1,7 +1,6 @@
 Imports System.IO
 Imports System.Reflection
 Imports OBRAVEL.MILEZA.BIMLINK.LINKS
-Imports OBRAVEL.MILEZA.BIMLINK.READERS
 
 ''' <summary>
 ''' Jobs 003-J0 to J13, through the handlers of the two forms.

@@ -37,9 +37,9 @@ Public MustInherit Class HostTest
         Return CType(Assert.Single(Bim()("Parts")), JObject)
     End Function
 
-    ''' <summary>Starts the BIM model from stubs/BimProgram/models/&lt;name&gt;.json.</summary>
+    ''' <summary>Starts the BIM model, replacing any before, from stubs/BimProgram/models/&lt;name&gt;.json.</summary>
     Protected Sub UseBim(name As String)
-        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "models", name & ".json"), BimFile)
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "models", name & ".json"), BimFile, True)
     End Sub
 
     ''' <summary>Changes the analysis model file before the program links to it.</summary>

@@ -1,4 +1,3 @@
-Imports System.IO
 Imports OBRAVEL.MILEZA.BIMLINK.INFO_STRUCTURES
 Imports OBRAVEL.MILEZA.BIMLINK.READERS
 Imports OBRAVEL.MILEZA.BIMLINK.TOOLS
@@ -65,10 +64,8 @@ Public Class RuleTests
 
     <Fact>
     Public Sub SelectionFiltersKeepOnlyTheAskedOrientation()
-        Dim model = Analysis()
-        model("Selection") = JArray.FromObject({New With {.Type = 2, .Name = "D1"}, New With {.Type = 5, .Name = "F1"},
-                                                New With {.Type = 5, .Name = "W1"}, New With {.Type = 1, .Name = "1"}})
-        File.WriteAllText(AnalysisFile, model.ToString())
+        EditAnalysis(Sub(m) m("Selection") = JArray.FromObject({New With {.Type = 2, .Name = "D1"}, New With {.Type = 5, .Name = "F1"},
+                                                                  New With {.Type = 5, .Name = "W1"}, New With {.Type = 1, .Name = "1"}}))
         Dim r As New cRead_ETABSV17(Linked())
         Assert.Equal({"D1"}, r.Get_SDB_Model_Braces_From_Selector().elementsname)
         Assert.Empty(r.Get_SDB_Model_Colmns_From_Selector().elementsname)
