@@ -13,7 +13,7 @@ namespace CadProgram
         internal static readonly Documents Docs = new Documents();
 
         public object Application => Shared;
-        public object ActiveDocument { get => Docs.Active; set => Docs.Active = (Document)value; }
+        public object ActiveDocument => Docs.Active;
         public object Documents => Docs;
         public object Caption => "CadProgram - [" + Docs.Active.Name + "]";
         public int LocaleId => 1033;

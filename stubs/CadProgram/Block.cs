@@ -150,7 +150,6 @@ namespace CadProgram
         public object InsertionPoint { get => G.Copy(P); set => P = G.Pt(value); }
         public object Rotation { get; set; } = 0.0;
         public object ScaleFactor { get; set; } = 1.0;
-        public object Height { get; set; } = 2.5;
 
         internal override void Transform(Xf m)
         {

@@ -109,12 +109,26 @@ namespace CadProgram
         }
     }
 
-    /// <summary>A region made of closed loops, holes included.</summary>
-    public class Region : Entity
+    /// <summary>What regions and hatches share: closed loops, holes included, moved and copied with the entity.</summary>
+    public abstract class LoopEntity : Entity
     {
         public List<Loop> Loops = new List<Loop>();
-        public override string ObjectName => "AcDbRegion";
         public double Area => Loops.Sum(l => l.Hole ? -l.Area : l.Area);
+
+        internal override void Transform(Xf m) => Loops.ForEach(l => l.Edges.ForEach(e => e.Transform(m)));
+
+        internal override Entity Clone()
+        {
+            var c = (LoopEntity)base.Clone();
+            c.Loops = Loops.Select(l => l.Clone()).ToList();
+            return c;
+        }
+    }
+
+    /// <summary>A region made of closed loops, holes included.</summary>
+    public class Region : LoopEntity
+    {
+        public override string ObjectName => "AcDbRegion";
 
         /// <summary>Union and subtraction move the operand's loops into this region and delete the operand.</summary>
         public void Boolean(object Operation, object Region)
@@ -131,22 +145,12 @@ namespace CadProgram
         internal bool Contains(double[] p) =>
             Loops.Any(l => !l.Hole && G.Inside(l.Outline(), p)) && !Loops.Any(l => l.Hole && G.Inside(l.Outline(), p));
 
-        internal override void Transform(Xf m) => Loops.ForEach(l => l.Edges.ForEach(e => e.Transform(m)));
-
         internal override IEnumerable<double[]> Extent() => Loops.Where(l => !l.Hole).SelectMany(l => l.Edges).SelectMany(e => e.Extent());
-
-        internal override Entity Clone()
-        {
-            var c = (Region)base.Clone();
-            c.Loops = Loops.Select(l => l.Clone()).ToList();
-            return c;
-        }
     }
 
     /// <summary>A hatch keeps copies of its boundary loops.</summary>
-    public class Hatch : Entity
+    public class Hatch : LoopEntity
     {
-        public List<Loop> Loops = new List<Loop>();
         public override string ObjectName => "AcDbHatch";
         public object PatternName { get; private set; }
         public object PatternType { get; private set; }
@@ -167,7 +171,6 @@ namespace CadProgram
         public object GradientColor2 { get; set; } = new AcCmColor();
         public object GradientName { get; set; } = "";
         public int NumberOfLoops => Loops.Count;
-        public double Area => Loops.Sum(l => l.Hole ? -l.Area : l.Area);
 
         internal Hatch(object patternType, object patternName)
         {
@@ -204,19 +207,12 @@ namespace CadProgram
 
         internal override void Transform(Xf m)
         {
-            Loops.ForEach(l => l.Edges.ForEach(e => e.Transform(m)));
+            base.Transform(m);
             Origin = m.Apply(G.Pt(Origin));
             PatternScale = G.Num(PatternScale) * m.Factor;
         }
 
         internal override IEnumerable<double[]> Extent() => Loops.SelectMany(l => l.Edges).SelectMany(e => e.Extent());
-
-        internal override Entity Clone()
-        {
-            var c = (Hatch)base.Clone();
-            c.Loops = Loops.Select(l => l.Clone()).ToList();
-            return c;
-        }
     }
 
     /// <summary>Aligned, radial, diametric and 3-point angular dimensions measured from their points.</summary>
