@@ -7,25 +7,15 @@ namespace BridgeApi
 {
     public class BridgeAdvancedSuper : HostObject, cBridgeAdvancedSuper
     {
-        public BridgeAdvancedSuper(BridgeModel m) : base(m)
-        {
-            BASConcBox = new BASConcBox(m);
-            BASConcBox2 = new BASConcBox2(m);
-            BASPrecastComp = new BASPrecastComp(m);
-            BASConcSlab = new BASConcSlab(m);
-            BASConcSolid = new BASConcSolid(m);
-            BASConcTBeam = new BASConcTBeam(m);
-            BASSteelIComp = new BASSteelIComp(m);
-            BASSteelUComp = new BASSteelUComp(m);
-        }
-        public cBASConcBox BASConcBox { get; }
-        public cBASConcBox2 BASConcBox2 { get; }
-        public cBASPrecastComp BASPrecastComp { get; }
-        public cBASConcSlab BASConcSlab { get; }
-        public cBASConcSolid BASConcSolid { get; }
-        public cBASConcTBeam BASConcTBeam { get; }
-        public cBASSteelIComp BASSteelIComp { get; }
-        public cBASSteelUComp BASSteelUComp { get; }
+        public BridgeAdvancedSuper(BridgeModel m) : base(m) { }
+        public cBASConcBox BASConcBox => Child<BASConcBox>();
+        public cBASConcBox2 BASConcBox2 => Child<BASConcBox2>();
+        public cBASPrecastComp BASPrecastComp => Child<BASPrecastComp>();
+        public cBASConcSlab BASConcSlab => Child<BASConcSlab>();
+        public cBASConcSolid BASConcSolid => Child<BASConcSolid>();
+        public cBASConcTBeam BASConcTBeam => Child<BASConcTBeam>();
+        public cBASSteelIComp BASSteelIComp => Child<BASSteelIComp>();
+        public cBASSteelUComp BASSteelUComp => Child<BASSteelUComp>();
 
         BridgeModel.BridgeObject B(string name) => M.BridgeObjects.TryGetValue(name, out var b) ? b : null;
         BridgeModel.SuperCut Cut(string name, int index)
@@ -145,16 +135,12 @@ namespace BridgeApi
         public int GetSuperCutValues(string Name, int CutIndex, int Item, ref double Value)
         {
             var c = Cut(Name, CutIndex);
-            if (c == null || !c.Values.TryGetValue(Item, out var v)) return 1;
-            Value = v;
-            return 0;
+            return c == null ? 1 : Read(c.Values, Item, ref Value);
         }
         public int GetSpanData(string Name, int Span, int Item, ref double Value)
         {
             var b = B(Name);
-            if (b == null || !b.SpanData.TryGetValue((Span, Item), out var v)) return 1;
-            Value = v;
-            return 0;
+            return b == null ? 1 : Read(b.SpanData, (Span, Item), ref Value);
         }
         public int GetSpanSupports(string Name, ref int Count, ref double[] Station, ref double[] Skew, ref int[] SupportType, ref int[] Continuity)
         {
@@ -193,12 +179,12 @@ namespace BridgeApi
         }
     }
 
-    public class BASConcBox : HostObject, cBASConcBox { public BASConcBox(BridgeModel m) : base(m) { } }
-    public class BASConcBox2 : HostObject, cBASConcBox2 { public BASConcBox2(BridgeModel m) : base(m) { } }
-    public class BASPrecastComp : HostObject, cBASPrecastComp { public BASPrecastComp(BridgeModel m) : base(m) { } }
-    public class BASConcSlab : HostObject, cBASConcSlab { public BASConcSlab(BridgeModel m) : base(m) { } }
-    public class BASConcSolid : HostObject, cBASConcSolid { public BASConcSolid(BridgeModel m) : base(m) { } }
-    public class BASConcTBeam : HostObject, cBASConcTBeam { public BASConcTBeam(BridgeModel m) : base(m) { } }
-    public class BASSteelIComp : HostObject, cBASSteelIComp { public BASSteelIComp(BridgeModel m) : base(m) { } }
-    public class BASSteelUComp : HostObject, cBASSteelUComp { public BASSteelUComp(BridgeModel m) : base(m) { } }
+    public class BASConcBox : HostObject, cBASConcBox { }
+    public class BASConcBox2 : HostObject, cBASConcBox2 { }
+    public class BASPrecastComp : HostObject, cBASPrecastComp { }
+    public class BASConcSlab : HostObject, cBASConcSlab { }
+    public class BASConcSolid : HostObject, cBASConcSolid { }
+    public class BASConcTBeam : HostObject, cBASConcTBeam { }
+    public class BASSteelIComp : HostObject, cBASSteelIComp { }
+    public class BASSteelUComp : HostObject, cBASSteelUComp { }
 }

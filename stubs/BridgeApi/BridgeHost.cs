@@ -2,7 +2,9 @@
 // root objects over one model, and the IPC channel that serves them for channel mode.
 using System;
 using System.Collections;
+using System.Collections.Concurrent;
 using System.Collections.Generic;
+using System.Linq;
 using System.Runtime.Remoting;
 using System.Runtime.Remoting.Channels;
 using System.Runtime.Remoting.Channels.Ipc;
@@ -60,10 +62,29 @@ namespace BridgeApi
     }
 
     // Base of every host object: reachable through a channel, with a lease that never expires.
+    // The roots get the model; each child is built once, on first read, over its parent's model.
     public class HostObject : MarshalByRefObject
     {
-        protected readonly BridgeModel M;
-        public HostObject(BridgeModel model) { M = model; }
+        protected BridgeModel M { get; private set; }
+        readonly ConcurrentDictionary<Type, HostObject> children = new ConcurrentDictionary<Type, HostObject>();
+        protected HostObject() { }
+        protected HostObject(BridgeModel model) { M = model; }
         public override object InitializeLifetimeService() => null;
+
+        protected T Child<T>() where T : HostObject, new() => (T)children.GetOrAdd(typeof(T), _ => new T { M = M });
+
+        // Status 1 leaves the ByRef value as it came.
+        protected static int Read<TKey, TValue>(Dictionary<TKey, TValue> values, TKey key, ref TValue value)
+        {
+            if (!values.TryGetValue(key, out var v)) return 1;
+            value = v;
+            return 0;
+        }
+        protected static int NameList(IEnumerable<string> names, ref int count, ref string[] list)
+        {
+            list = names.ToArray();
+            count = list.Length;
+            return 0;
+        }
     }
 }

@@ -1,5 +1,6 @@
 // Stand-in for the analysis program's bridge API objects: the bridge modeler and its children
 // (cross diaphragms, superstructure sections, layout lines, bridge objects, concrete pours).
+using System.Collections.Generic;
 using System.Linq;
 using BelvoTec;
 
@@ -7,77 +8,52 @@ namespace BridgeApi
 {
     public class BridgeModeler : HostObject, cBridgeModeler
     {
-        public BridgeModeler(BridgeModel m) : base(m)
-        {
-            CrossDiaphragm = new BridgeCrossDiaphragm(m);
-            SuperSection = new BridgeSection(m);
-            LayoutLine = new BridgeLayoutLine(m);
-            BridgeObj = new Bridge(m);
-            ConcretePour = new BridgeConcretePour(m);
-        }
-        public cBridgeCrossDiaphragm CrossDiaphragm { get; }
-        public cBridgeSection SuperSection { get; }
-        public cBridgeLayoutLine LayoutLine { get; }
-        public cBridge BridgeObj { get; }
-        public cBridgeConcretePour ConcretePour { get; }
+        public BridgeModeler(BridgeModel m) : base(m) { }
+        public cBridgeCrossDiaphragm CrossDiaphragm => Child<BridgeCrossDiaphragm>();
+        public cBridgeSection SuperSection => Child<BridgeSection>();
+        public cBridgeLayoutLine LayoutLine => Child<BridgeLayoutLine>();
+        public cBridge BridgeObj => Child<Bridge>();
+        public cBridgeConcretePour ConcretePour => Child<BridgeConcretePour>();
     }
 
-    public class BridgeCrossDiaphragm : HostObject, cBridgeCrossDiaphragm
+    // Names kept with a type and a parent: cross diaphragms and superstructure sections.
+    public abstract class TypedNames : HostObject
     {
-        public BridgeCrossDiaphragm(BridgeModel m) : base(m)
-        {
-            Beam = new BCD_Beam(m);
-            Brace = new BCD_Brace(m);
-            Solid = new BCD_Solid(m);
-        }
-        public cBCD_Beam Beam { get; }
-        public cBCD_Brace Brace { get; }
-        public cBCD_Solid Solid { get; }
+        protected abstract Dictionary<string, (int Type, string Parent)> Items { get; }
 
-        public int Add(string Name, int DType, ref string ParentDiaphragm)
+        public int Add(string Name, int Type, ref string Parent)
         {
-            if (M.Diaphragms.ContainsKey(Name)) return 1;
-            M.Diaphragms[Name] = (DType, ParentDiaphragm);
+            if (Items.ContainsKey(Name)) return 1;
+            Items[Name] = (Type, Parent);
             return 0;
         }
-        public int Delete(string Name) => M.Diaphragms.Remove(Name) ? 0 : 1;
-        public int GetNameList(ref int NumberNames, ref string[] MyName, int DType)
-        {
-            MyName = M.Diaphragms.Where(d => DType == 0 || d.Value.Type == DType).Select(d => d.Key).ToArray();
-            NumberNames = MyName.Length;
-            return 0;
-        }
+        public int Delete(string Name) => Items.Remove(Name) ? 0 : 1;
+        // Type 0 lists every name.
+        public int GetNameList(ref int NumberNames, ref string[] MyName, int Type) =>
+            NameList(Items.Where(i => Type == 0 || i.Value.Type == Type).Select(i => i.Key), ref NumberNames, ref MyName);
+    }
+
+    public class BridgeCrossDiaphragm : TypedNames, cBridgeCrossDiaphragm
+    {
+        protected override Dictionary<string, (int Type, string Parent)> Items => M.Diaphragms;
+        public cBCD_Beam Beam => Child<BCD_Beam>();
+        public cBCD_Brace Brace => Child<BCD_Brace>();
+        public cBCD_Solid Solid => Child<BCD_Solid>();
+
         // DType comes in by value, so only the status answers.
         public int GetCrossDiaphragmType(string Name, int DType) => M.Diaphragms.ContainsKey(Name) ? 0 : 1;
     }
 
-    public class BCD_Beam : HostObject, cBCD_Beam { public BCD_Beam(BridgeModel m) : base(m) { } }
-    public class BCD_Brace : HostObject, cBCD_Brace { public BCD_Brace(BridgeModel m) : base(m) { } }
-    public class BCD_Solid : HostObject, cBCD_Solid { public BCD_Solid(BridgeModel m) : base(m) { } }
+    public class BCD_Beam : HostObject, cBCD_Beam { }
+    public class BCD_Brace : HostObject, cBCD_Brace { }
+    public class BCD_Solid : HostObject, cBCD_Solid { }
 
-    public class BridgeSection : HostObject, cBridgeSection
+    public class BridgeSection : TypedNames, cBridgeSection
     {
-        public BridgeSection(BridgeModel m) : base(m)
-        {
-            SteelGirderI = new BS_SteelGirderI(m);
-            SteelGirderU = new BS_SteelGirderU(m);
-        }
-        public cBS_SteelGirderI SteelGirderI { get; }
-        public cBS_SteelGirderU SteelGirderU { get; }
+        protected override Dictionary<string, (int Type, string Parent)> Items => M.Sections;
+        public cBS_SteelGirderI SteelGirderI => Child<BS_SteelGirderI>();
+        public cBS_SteelGirderU SteelGirderU => Child<BS_SteelGirderU>();
 
-        public int Add(string Name, int SectionType, ref string parentSection)
-        {
-            if (M.Sections.ContainsKey(Name)) return 1;
-            M.Sections[Name] = (SectionType, parentSection);
-            return 0;
-        }
-        public int Delete(string Name) => M.Sections.Remove(Name) ? 0 : 1;
-        public int GetNameList(ref int NumberNames, ref string[] MyName, int SectionType)
-        {
-            MyName = M.Sections.Where(s => SectionType == 0 || s.Value.Type == SectionType).Select(s => s.Key).ToArray();
-            NumberNames = MyName.Length;
-            return 0;
-        }
         public int GetSectionType(string Name, ref int SectionType)
         {
             if (!M.Sections.TryGetValue(Name, out var s)) return 1;
@@ -93,19 +69,13 @@ namespace BridgeApi
         }
     }
 
-    public class BS_SteelGirderI : HostObject, cBS_SteelGirderI { public BS_SteelGirderI(BridgeModel m) : base(m) { } }
-    public class BS_SteelGirderU : HostObject, cBS_SteelGirderU { public BS_SteelGirderU(BridgeModel m) : base(m) { } }
-    public class Bridge : HostObject, cBridge { public Bridge(BridgeModel m) : base(m) { } }
+    public class BS_SteelGirderI : HostObject, cBS_SteelGirderI { }
+    public class BS_SteelGirderU : HostObject, cBS_SteelGirderU { }
+    public class Bridge : HostObject, cBridge { }
 
     public class BridgeLayoutLine : HostObject, cBridgeLayoutLine
     {
-        public BridgeLayoutLine(BridgeModel m) : base(m) { }
-        public int GetNameList(ref int NumberNames, ref string[] MyName)
-        {
-            MyName = M.LayoutLines.Keys.ToArray();
-            NumberNames = MyName.Length;
-            return 0;
-        }
+        public int GetNameList(ref int NumberNames, ref string[] MyName) => NameList(M.LayoutLines.Keys, ref NumberNames, ref MyName);
         public int GetLayoutLineDataGeneral(string Name, ref string CoordSys, ref double InitStation, ref string InitBearing, ref double InitBearingVal, ref double InitGrade, ref double EndStation, ref double X, ref double Y, ref double Z)
         {
             if (!M.LayoutLines.TryGetValue(Name, out var l)) return 1;
@@ -116,13 +86,7 @@ namespace BridgeApi
 
     public class BridgeConcretePour : HostObject, cBridgeConcretePour
     {
-        public BridgeConcretePour(BridgeModel m) : base(m) { }
-        public int GetNameList(ref int NumberNames, ref string[] MyName)
-        {
-            MyName = M.ConcretePours.ToArray();
-            NumberNames = MyName.Length;
-            return 0;
-        }
+        public int GetNameList(ref int NumberNames, ref string[] MyName) => NameList(M.ConcretePours, ref NumberNames, ref MyName);
     }
 
     public class BridgeGroup : HostObject, cBridgeGroup

@@ -7,13 +7,9 @@ namespace BridgeApi
 {
     public class BridgeDesignRequest : HostObject, cBridgeDesignRequest
     {
-        public BridgeDesignRequest(BridgeModel m) : base(m)
-        {
-            Superstructure = new BridgeDesignRequestSuper(m);
-            Member = new BridgeDesignRequestMember(m);
-        }
-        public cBridgeDesignRequestSuper Superstructure { get; }
-        public cBridgeDesignRequestMember Member { get; }
+        public BridgeDesignRequest(BridgeModel m) : base(m) { }
+        public cBridgeDesignRequestSuper Superstructure => Child<BridgeDesignRequestSuper>();
+        public cBridgeDesignRequestMember Member => Child<BridgeDesignRequestMember>();
 
         public int Add(string RequestName, int RequestType)
         {
@@ -30,12 +26,8 @@ namespace BridgeApi
         }
         public int Count(int RequestType) => M.Requests.Values.Count(r => RequestType == 0 || r.Type == RequestType);
         public int Delete(string RequestName) => M.Requests.Remove(RequestName) ? 0 : 1;
-        public int GetNameList(ref int NumberNames, ref string[] RequestName, int RequestType)
-        {
-            RequestName = M.Requests.Where(r => RequestType == 0 || r.Value.Type == RequestType).Select(r => r.Key).ToArray();
-            NumberNames = RequestName.Length;
-            return 0;
-        }
+        public int GetNameList(ref int NumberNames, ref string[] RequestName, int RequestType) =>
+            NameList(M.Requests.Where(r => RequestType == 0 || r.Value.Type == RequestType).Select(r => r.Key), ref NumberNames, ref RequestName);
         public int GetBridgeObject(string RequestName, ref string ObjectName)
         {
             if (!M.Requests.TryGetValue(RequestName, out var r)) return 1;
@@ -71,7 +63,6 @@ namespace BridgeApi
     // Demand lists shared by the superstructure and member requests.
     public class RequestDemands : HostObject
     {
-        public RequestDemands(BridgeModel m) : base(m) { }
         protected BridgeModel.Demand Find(string request, string demand) =>
             M.Requests.TryGetValue(request, out var r) ? r.Demands.FirstOrDefault(d => d.Name == demand) : null;
 
@@ -79,9 +70,7 @@ namespace BridgeApi
         public int GetDemandNameList(string RequestName, ref int NumberDemandNames, ref string[] DemandName)
         {
             if (!M.Requests.TryGetValue(RequestName, out var r)) return 1;
-            DemandName = r.Demands.Select(d => d.Name).ToArray();
-            NumberDemandNames = DemandName.Length;
-            return 0;
+            return NameList(r.Demands.Select(d => d.Name), ref NumberDemandNames, ref DemandName);
         }
         public int GetDemandCombo(string RequestName, string DemandName, ref string DemandCombo)
         {
@@ -94,27 +83,15 @@ namespace BridgeApi
 
     public class BridgeDesignRequestSuper : RequestDemands, cBridgeDesignRequestSuper
     {
-        public BridgeDesignRequestSuper(BridgeModel m) : base(m)
-        {
-            AASHTO_LRFD_2007 = new BDRS_AASHTO_LRFD_2007(m);
-            AASHTO_STD_2002 = new BDRS_AASHTO_STD_2002(m);
-            CANCSAS606 = new BDRS_CAN_CSA_S6_06(m);
-            EUROCODE = new BDRS_EUROCODE(m);
-            IRC2011 = new BDRS_IRC2011(m);
-            JTG_D62_2004 = new BDRS_JTG_D62_2004(m);
-            RussianSNiP = new BDRS_RussianSNiP(m);
-            BS5400 = new BDRS_BS5400(m);
-            NZTA_BM = new BDRS_NZTA_BM(m);
-        }
-        public cBDRS_AASHTO_LRFD_2007 AASHTO_LRFD_2007 { get; }
-        public cBDRS_AASHTO_STD_2002 AASHTO_STD_2002 { get; }
-        public cBDRS_CAN_CSA_S6_06 CANCSAS606 { get; }
-        public cBDRS_EUROCODE EUROCODE { get; }
-        public cBDRS_IRC2011 IRC2011 { get; }
-        public cBDRS_JTG_D62_2004 JTG_D62_2004 { get; }
-        public cBDRS_RussianSNiP RussianSNiP { get; }
-        public cBDRS_BS5400 BS5400 { get; }
-        public cBDRS_NZTA_BM NZTA_BM { get; }
+        public cBDRS_AASHTO_LRFD_2007 AASHTO_LRFD_2007 => Child<BDRS_AASHTO_LRFD_2007>();
+        public cBDRS_AASHTO_STD_2002 AASHTO_STD_2002 => Child<BDRS_AASHTO_STD_2002>();
+        public cBDRS_CAN_CSA_S6_06 CANCSAS606 => Child<BDRS_CAN_CSA_S6_06>();
+        public cBDRS_EUROCODE EUROCODE => Child<BDRS_EUROCODE>();
+        public cBDRS_IRC2011 IRC2011 => Child<BDRS_IRC2011>();
+        public cBDRS_JTG_D62_2004 JTG_D62_2004 => Child<BDRS_JTG_D62_2004>();
+        public cBDRS_RussianSNiP RussianSNiP => Child<BDRS_RussianSNiP>();
+        public cBDRS_BS5400 BS5400 => Child<BDRS_BS5400>();
+        public cBDRS_NZTA_BM NZTA_BM => Child<BDRS_NZTA_BM>();
 
         public int AddDemand(string RequestName, string DemandName)
         {
@@ -189,8 +166,7 @@ namespace BridgeApi
 
     public class BridgeDesignRequestMember : RequestDemands, cBridgeDesignRequestMember
     {
-        public BridgeDesignRequestMember(BridgeModel m) : base(m) { AllCodes = new BDRM_AllCodes(m); }
-        public cBDRM_AllCodes AllCodes { get; }
+        public cBDRM_AllCodes AllCodes => Child<BDRM_AllCodes>();
 
         public int GetSelectedMembers(string RequestName, ref int NumberItems, ref eItemType[] ItemType, ref string[] ItemName)
         {
@@ -204,7 +180,6 @@ namespace BridgeApi
 
     public class BDRM_AllCodes : HostObject, cBDRM_AllCodes
     {
-        public BDRM_AllCodes(BridgeModel m) : base(m) { }
         public int GetCheckType(string RequestName, ref int CheckType)
         {
             if (!M.Requests.TryGetValue(RequestName, out var r) || r.MemberCheckType == null) return 1;
