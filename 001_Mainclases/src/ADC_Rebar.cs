@@ -68,6 +68,9 @@ public class ADC_Rebar : MonoBehaviour
             if (Input.GetKeyDown(KeyCode.Delete))
             {
                 StruturalBeam.instacia.beam.Delete_Long_Rebar(index);
+                // The bar is drawn twice (in place and in the schedule) and both copies may be
+                // selected; the other copy must not delete again this frame.
+                foreach (GameObject g in StruturalBeam.instacia.rebarsHook) g.GetComponent<ADC_Rebar>().selectBool = false;
                 StruturalBeam.instacia.rebarElemetns = null;
                 StruturalBeam.instacia.Reload();
             }

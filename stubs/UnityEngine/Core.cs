@@ -124,7 +124,6 @@ namespace UnityEngine
         internal bool destroyed;
         public virtual string name { get; set; }
         public static void Destroy(Object obj) { EngineHost.Destroy(obj); }
-        public static T Instantiate<T>(T original) where T : Object => EngineHost.Instantiate(original, null, null, null);
         public static T Instantiate<T>(T original, Vector3 position, Quaternion rotation, Transform parent) where T : Object => EngineHost.Instantiate(original, position, rotation, parent);
         public static T Instantiate<T>(T original, Vector3 position, Quaternion rotation) where T : Object => EngineHost.Instantiate(original, position, rotation, null);
         public static T Instantiate<T>(T original, Transform parent) where T : Object => EngineHost.Instantiate(original, null, null, parent);

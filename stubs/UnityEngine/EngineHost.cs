@@ -168,14 +168,7 @@ namespace UnityEngine
             return typeof(T) == typeof(GameObject) ? (T)(Object)go : go.GetComponent<T>();
         }
 
-        // An object given to Destroy gets no more messages, though it goes only at the end of the frame.
-        private static bool Live(MonoBehaviour b)
-        {
-            if (b.destroyed || !b.awoken || !b.enabled || !b.gameObject.activeInHierarchy || toDestroy.Contains(b)) return false;
-            for (Transform t = b.transform; !(t is null); t = t.parent)
-                if (toDestroy.Contains(t.gameObject)) return false;
-            return true;
-        }
+        private static bool Live(MonoBehaviour b) => !b.destroyed && b.awoken && b.enabled && b.gameObject.activeInHierarchy;
 
         private static void EnsureStarted(MonoBehaviour b)
         {

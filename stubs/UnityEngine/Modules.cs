@@ -101,10 +101,7 @@ namespace UnityEngine.Rendering
 
 namespace UnityEngine.Assertions.Must
 {
-    public static class MustExtensions
-    {
-        public static void MustBeTrue(this bool value) { if (!value) throw new Exception("Assertion failed"); }
-    }
+    public static class MustExtensions { }
 }
 
 namespace TMPro
