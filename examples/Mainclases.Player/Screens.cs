@@ -112,12 +112,14 @@ namespace Mainclases.Player
             return d;
         }
 
-        // A numeric field with its ImputFieldNum, as the scenes hold them.
+        // A numeric field with its ImputFieldNum and its + and - buttons, as the scenes hold them.
         static ImputFieldNum Num(string name, Action<string> endEdit = null)
         {
             InputField f = Field(name, "0", endEdit);
             ImputFieldNum n = f.gameObject.AddComponent<ImputFieldNum>();
             n.Input = f;
+            Btn(name + " +", n.Btn_Sumar);
+            Btn(name + " -", n.Btn_Resta);
             return n;
         }
 
@@ -304,7 +306,7 @@ namespace Mainclases.Player
             c.l1Input = Field("l1Input", "0", t => c.ChangeL1());
             c.l3Input = Field("l3Input", "0", t => c.ChangeL3());
             c.textL2 = Control<Text>("textL2");
-            c.container = Panel("ColunmUI container");
+            c.container = Obj("ColunmUI container", canvas);
             GameObject manager = Obj("ManagerColunm");
             ManagerColunm mc = manager.AddComponent<ManagerColunm>();
             mc.dropdown = Drop("dropdown", i => mc.Change());
@@ -317,7 +319,7 @@ namespace Mainclases.Player
             z.LInput = Field("LInput", "0", t => z.ChangeL());
             z.EspInput = Field("EspInput", "0", t => z.ChangeEsp());
             z.WInput = Field("WInput", "0", t => z.ChangeWidth());
-            z.container = Panel("ZapataUI container");
+            z.container = Obj("ZapataUI container", canvas);
             Buttons(mc, "Change", "Save");
             ScreenButtons(mc.LoadScene, "FrameSections", "StruturalBeam", "WallSections");
             Show(ui, manager, footing);

@@ -266,12 +266,14 @@ namespace Mainclases.Tests
         {
             Play.Start("StruturalBeam");
             ImputFieldNum n = S.angle1Beam;
-            n.Btn_Sumar();
+            Play.Press("angle1Beam +");
             Assert.Equal(5, n.value);
             Assert.Equal("5", n.Input.text);
-            n.Btn_Resta();
-            n.Btn_Resta();
+            Play.Press("angle1Beam -");
+            Assert.Equal("0", n.Input.text);
+            Play.Press("angle1Beam -");
             Assert.Equal(0, n.value);
+            Assert.Equal("0", n.Input.text);
             Play.Type("angle1Beam", "abc");
             Assert.Equal(0, n.value);
             Assert.Equal("0", n.Input.text);

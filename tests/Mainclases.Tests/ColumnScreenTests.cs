@@ -15,6 +15,7 @@ namespace Mainclases.Tests
         public void J13_ColumnTiesAndFootingEdited()
         {
             Play.Start("Colunm");
+            Assert.False(ColunmUI.instancia.container.activeSelf || ZapataUI.instancia.container.activeSelf);
             GameObject column = GameObject.Find("Colunm");
             Line[] lines = Play.All<Line>(column);
             SelectCollisionIndex[] segments = Play.All<SelectCollisionIndex>(column);

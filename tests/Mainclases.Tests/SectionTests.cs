@@ -76,6 +76,15 @@ namespace Mainclases.Tests
         }
 
         [Fact]
+        public void CircularSectionGetsOneBarPositionPerBar()
+        {
+            Workspace.Reset();
+            Frame_Section_circular c = new Frame_Section_circular("D50", 0.50, 0.04, 1);
+            c.Set_Circ_Rebar("16", 6, "10");
+            Assert.Equal(6, c.Circ_Rebar.Barpos.Count);
+        }
+
+        [Fact]
         public void BeamCageCountsFollowMinimumQuantityAndHeight()
         {
             Workspace.Reset();

@@ -26,7 +26,7 @@ namespace Mainclases.Tests
             Wall_Section s = new Wall_Section(wall, 0.025, 4, 3, 0.2);
             Assert.NotEmpty(s.Contorno);
             Assert.NotEmpty(s.Rect_Rebars.Concat<object>(s.Poly_Rebars));
-            Assert.True(s.Quantity > 0);
+            Assert.Equal((s.Rect_Rebars.Sum(r => r.Reinforce_area) + s.Poly_Rebars.Sum(r => r.Reinforce_area)) / s.Area, s.Quantity, 9);
 
             List<Points> corners = new List<Points> { new Points(0, 0), new Points(1, 0), new Points(1, 0.6), new Points(0, 0.6) };
             Poly_Rebar p = new Poly_Rebar(corners, 0.04, 2, 4, 3, 0.15);

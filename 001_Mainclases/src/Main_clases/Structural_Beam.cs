@@ -724,7 +724,7 @@ namespace Main_clases
                         tie_Distributions.Add(td);
                         ShowID = "";
                         td = new Tie_distribution(false, Data_Static.rebars_Pieces.tie_Rebar_Rectangulars[Sections.Last().Rect_Rebar.Tie_ind[0]].Rebar_ind, Data_Static.rebars_Pieces.tie_Rebar_Rectangulars[Sections.Last().Rect_Rebar.Tie_ind[0]].Rebar_ind, Data_Static.rebars_Pieces.tie_Rebar_Rectangulars[Sections.Last().Rect_Rebar.Tie_ind[0]].Rebar_ind);
-                        td.MaxElDim = b.V[i];
+                        td.MaxElDim = b.V[i + 1];
                         indshow++;
                         indsecc++;
                     }
@@ -1474,7 +1474,7 @@ namespace Main_clases
 
                         int r_ind = 0;
                         int r_ind1 = 1;
-                        while (p1.PsX > p_R[r_ind] + offset)
+                        while (p1.PsX > p_R[r_ind] + offset && r_ind < p_L.Count - 1)
                         {
                             if (r_ind < p_L.Count - 1)
                             {
@@ -1620,7 +1620,7 @@ namespace Main_clases
 
                     int r_ind = 0;
                     int r_ind1 = 1;
-                    while (p1.PsX > p_R[r_ind] + offset)
+                    while (p1.PsX > p_R[r_ind] + offset && r_ind < p_L.Count - 1)
                     {
                         if (r_ind < p_L.Count - 1)
                         {

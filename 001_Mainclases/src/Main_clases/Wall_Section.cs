@@ -1544,14 +1544,12 @@ namespace Main_clases
             Quantity = 0;
             for (int i = 0; i < Rect_Rebars.Count; i++)
             {
-                // Each rebar's Reinforce_area is added twice, and any exception while reading it
+                // Each rebar's Reinforce_area is added once, and any exception while reading it
                 // is swallowed, so a failing cage adds nothing to the sum and no error is raised.
-                try { Quantity += Rect_Rebars[i].Reinforce_area; } catch { }
                 try { Quantity += Rect_Rebars[i].Reinforce_area; } catch { }
             }
             for (int i = 0; i < Poly_Rebars.Count; i++)
             {
-                try { Quantity += Poly_Rebars[i].Reinforce_area; } catch { }
                 try { Quantity += Poly_Rebars[i].Reinforce_area; } catch { }
             }
             // Turns the summed steel area into a ratio of the section area; an Area of zero makes
