@@ -19,8 +19,8 @@ namespace Tekla.Structures.Model
             return index < objects.Count;
         }
 
-        /// <summary>Nothing before the first MoveNext and after the last object.</summary>
-        public ModelObject Current => index >= 0 && index < objects.Count ? objects[index] : null;
+        /// <summary>The first object before the first MoveNext; Nothing for an empty selection and after the last object.</summary>
+        public ModelObject Current => objects.ElementAtOrDefault(System.Math.Max(index, 0));
     }
 }
 

@@ -1,7 +1,9 @@
 // Stand-in for the analysis program's bridge API objects: the one in-memory model that every
 // host object reads and writes, in object mode and through the channel alike. Tests fill the
 // collections that no setter of the API reaches.
+using System;
 using System.Collections.Generic;
+using System.Linq;
 using BelvoTec;
 
 namespace BridgeApi
@@ -71,5 +73,26 @@ namespace BridgeApi
         public List<string> ConcretePours = new List<string>();
         public Dictionary<string, (string Name, int Type)[]> Groups = new Dictionary<string, (string, int)[]>();
         public Dictionary<string, BridgeObject> BridgeObjects = new Dictionary<string, BridgeObject>();
+
+        // The design-code and check values of a request (demand == null) or of one of its demands:
+        // a rename moves them to the new name, a delete (to == null) drops them.
+        public void MoveValues(string request, string demand, string to)
+        {
+            Move(CheckTypes, k => demand == null && k.Request == request, k => (k.Code, to), to);
+            Move(LiveLoad, k => demand == null && k.Request == request, k => (k.Code, to, k.Item), to);
+            Move(Capacity, k => demand == null && k.Request == request, k => (k.Check, to, k.Item), to);
+            Move(CapacityText, k => demand == null && k.Request == request, k => (k.Check, to, k.Item), to);
+            Move(DemandValues, k => k.Request == request && (demand == null || k.Demand == demand),
+                k => demand == null ? (k.Check, to, k.Demand, k.Item) : (k.Check, k.Request, to, k.Item), to);
+        }
+
+        static void Move<TKey, TValue>(Dictionary<TKey, TValue> values, Func<TKey, bool> match, Func<TKey, TKey> rename, string to)
+        {
+            foreach (TKey k in values.Keys.Where(match).ToList())
+            {
+                if (to != null) values[rename(k)] = values[k];
+                values.Remove(k);
+            }
+        }
     }
 }

@@ -30,6 +30,10 @@ Namespace TESTERS
             Dim _oTeklaSelector As New Tekla.Structures.Model.UI.ModelObjectSelector
             Dim _oSelectedObjects As Tekla.Structures.Model.ModelObjectEnumerator = _oTeklaSelector.GetSelectedObjects
 
+            Dim _bOnlyOne_Part As Boolean = Object.Equals(1, _oSelectedObjects.GetSize)
+            Dim _bPart_IsBeam As Boolean = Object.Equals(CLASS_REBAR_BEAM_RECTANGULAR_STIRRUP.FULLNAME_CLASS, _oSelectedObjects.Current.GetType.FullName)
+            Dim _bBeam_BeamType As Boolean = Object.Equals(CLASS_REBAR_BEAM_RECTANGULAR_STIRRUP.BEAM_TYPE_ENUM, CType(_oSelectedObjects.Current, Tekla.Structures.Model.Beam).Type)
+            Dim _bPart_CastUnitType As Boolean = Object.Equals(CLASS_REBAR_BEAM_RECTANGULAR_STIRRUP.CASTUNIT_TYPE, CType(_oSelectedObjects.Current, Tekla.Structures.Model.Part).CastUnitType)
 
 
             'BUCLE PARA LA SELECCION DEL CONJUNTO DE PIEZAS

@@ -19,6 +19,10 @@ Namespace TESTERS
             Dim modelObjectEnumerator As Tekla.Structures.Model.ModelObjectEnumerator
             Dim selector As New Tekla.Structures.Model.UI.ModelObjectSelector()
             modelObjectEnumerator = selector.GetSelectedObjects()
+            Dim x1 = Object.Equals(1, modelObjectEnumerator.GetSize())
+            Dim x2 = (Object.Equals(FULLNAME_CLASS, modelObjectEnumerator.Current.GetType().FullName))
+            Dim x3 = (Object.Equals(BEAM_TYPE_ENUM, (CType(modelObjectEnumerator.Current, Tekla.Structures.Model.ContourPlate).Type)))
+            Dim x4 = (Object.Equals(CASTUNIT_TYPE, (CType(modelObjectEnumerator.Current, Tekla.Structures.Model.Part).CastUnitType)))
             While modelObjectEnumerator.MoveNext()
                 ' Every selected object is cast to ContourPlate, so selecting any other object
                 ' type throws here.
