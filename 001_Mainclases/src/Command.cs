@@ -79,7 +79,7 @@ public static class Command
             case 0xb:
 
                 Read_Data_Interaction();
-                Debug.Log(interactiond_Command.elementType + "Story : " + interactiond_Command.beamIndexs.indexStory + " Beam :" + interactiond_Command.beamIndexs.indexBeam);
+                Debug.Log(interactiond_Command.elementType + "Story : " + interactiond_Command.beamIndexs?.indexStory + " Beam :" + interactiond_Command.beamIndexs?.indexBeam);
                 // Writing an int puts four bytes at offset 0 of the command view.
                 Command_writer.Write(0, (int)0x0);   //limpia el comando que se recibe
 
