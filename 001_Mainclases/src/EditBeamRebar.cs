@@ -71,7 +71,7 @@ public class EditBeamRebar : MonoBehaviour
                     // Rounded to 3 decimals so the comparison against the typed text is not upset
                     // by float noise.
                     length = ((float)System.Math.Round(StruturalBeam.instacia.beam.GetRebarLength(aDC_Rebar.index), 3));
-                    if (length != float.Parse(logitud.text))
+                    if (length != length_)
                     {
                         float aux = ((float)System.Math.Round(StruturalBeam.instacia.beam.GetRebarLenght1(aDC_Rebar.index), 3));
                         // If the result still differs, p1 and p2 are rebuilt from GetRebarLenght1
