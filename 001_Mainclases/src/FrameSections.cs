@@ -562,10 +562,10 @@ public class FrameSections : MonoBehaviour
                     //Creacion de lac caras
                     CreateEdge(Detailing.Data_Static.frame_Sections.Rectangulars[index].Rect_Rebar.Edge_barpos, Detailing.Data_Static.frame_Sections.Rectangulars[index].Rect_Rebar.Edge_bar_ind, countainer);
                     //Al cambiar el tipo de seccion settear el input
-                    if (selectObj == null)
+                    if (selectObj == null && Detailing.Data_Static.frame_Sections.Rectangulars[index].Rect_Rebar.Tie_ind.Count > 0)
                     {
-                        // When nothing is selected, the rebar dropdown follows the first tie, so
-                        // the section must have at least one tie.
+                        // When nothing is selected, the rebar dropdown follows the first tie, if
+                        // the section has one.
                         indexRebar.value = Detailing.Data_Static.rebars_Pieces.tie_Rebar_Rectangulars[
                             Detailing.Data_Static.frame_Sections.Rectangulars[index].Rect_Rebar.Tie_ind[0]].Rebar_ind;
                     }
@@ -609,7 +609,7 @@ public class FrameSections : MonoBehaviour
                 {
                     CreateRebarCircle(Detailing.Data_Static.frame_Sections.Rectangulars[index].Circ_Rebar.Barpos, Detailing.Data_Static.frame_Sections.Rectangulars[index].Circ_Rebar.Bar_ind, countainer);
                     //Al cambiar el tipo de seccion settear el input
-                    if (selectObj == null)
+                    if (selectObj == null && Detailing.Data_Static.frame_Sections.Rectangulars[index].Circ_Rebar.Tie_ind.Count > 0)
                     {                     
                         indexRebar.value = Detailing.Data_Static.rebars_Pieces.Tie_Rebar_circular[
                             Detailing.Data_Static.frame_Sections.Rectangulars[index].Circ_Rebar.Tie_ind[0]].Rebar_ind;
@@ -667,7 +667,7 @@ public class FrameSections : MonoBehaviour
                     //Creacion de lac caras
                     CreateEdge(Detailing.Data_Static.frame_Sections.Circular[index].Rect_Rebar.Edge_barpos, Detailing.Data_Static.frame_Sections.Circular[index].Rect_Rebar.Edge_bar_ind, countainer);
                     //Al cambiar el tipo de seccion settear el input
-                    if (selectObj == null)
+                    if (selectObj == null && Detailing.Data_Static.frame_Sections.Circular[index].Rect_Rebar.Tie_ind.Count > 0)
                     {
                         indexRebar.value = Detailing.Data_Static.rebars_Pieces.tie_Rebar_Rectangulars[
                             Detailing.Data_Static.frame_Sections.Circular[index].Rect_Rebar.Tie_ind[0]].Rebar_ind;
@@ -709,7 +709,7 @@ public class FrameSections : MonoBehaviour
                     CreateRebarCircle(Detailing.Data_Static.frame_Sections.Circular[index].Circ_Rebar.Barpos, Detailing.Data_Static.frame_Sections.Circular[index].Circ_Rebar.Bar_ind, countainer);
                     //Al cambiar el tipo de seccion settear el input
                     
-                    if (selectObj == null)
+                    if (selectObj == null && Detailing.Data_Static.frame_Sections.Circular[index].Circ_Rebar.Tie_ind.Count > 0)
                     {                      
                         indexRebar.value = Detailing.Data_Static.rebars_Pieces.Tie_Rebar_circular[
                             Detailing.Data_Static.frame_Sections.Circular[index].Circ_Rebar.Tie_ind[0]].Rebar_ind;
