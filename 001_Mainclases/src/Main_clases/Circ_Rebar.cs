@@ -173,6 +173,7 @@ namespace Main_clases
             // The five per-hook lists (Hook_ind, Hook_flip, Hook_Pos, Hook_Angle) must stay
             // aligned by index; every add here has a matching RemoveAt in Delete_Hook.
             Hook_ind.Add(Detailing.Data_Static.rebars_Pieces.Add_Hook_Rebar(_hook_));
+            Hook_volum += _hook_.Vol;
             // Hook_flip cycles 0,1,2,3 then back to 0, based only on the last hook added, so
             // deleting hooks can leave gaps in the sequence.
             if (Hook_flip.Count == 0 || Hook_flip.Last() == 3)
@@ -274,7 +275,8 @@ namespace Main_clases
                 Confinements_Bars_Dir2 -= 1;
                 Tie_area_Dir2 -= Detailing.configuration.rebars[Detailing.Data_Static.rebars_Pieces.hook_Rebar_s[Hook_ind[ind]].Rebar_ind].Area;
             }
-            // Hook_volum is not reduced here.
+            // Hook_volum is reduced by the volume of the removed hook.
+            Hook_volum -= Detailing.Data_Static.rebars_Pieces.hook_Rebar_s[Hook_ind[ind]].Vol;
             Hook_ind.RemoveAt(ind);
             Hook_flip.RemoveAt(ind);
             Hook_Pos.RemoveAt(ind);
@@ -296,6 +298,16 @@ namespace Main_clases
             // The old volume is removed first, and the new volume is added once the group and the
             // hook are updated.
             Hook_volum -= Hook_Unique[referncePivotNewList].Vol;
+            double areaChange = Detailing.configuration.rebars[rebarIndex].Area - Detailing.configuration.rebars[_newbarClone_.Rebar_ind].Area;
+            double hookAngle = Hook_Angle[indexHook];
+            if (Math.Abs(hookAngle) % Math.PI < 0.25f * Math.PI || Math.Abs(hookAngle) % Math.PI > 0.75f * Math.PI)
+            {
+                Tie_area_Dir3 += areaChange;
+            }
+            else
+            {
+                Tie_area_Dir2 += areaChange;
+            }
             // With a single copy the unique entry can be edited in place; otherwise the hook
             // leaves its group and is regrouped under its new bar.
             if (Hook_Unique_repeated[referncePivotNewList] == 1)
@@ -422,9 +434,8 @@ namespace Main_clases
         /// </summary>
         public bool Equals(Circ_Rebar circ)
         {
-            // The list fields are compared with ==, which on List<T> compares references, not
-            // contents.
-            return this.Barnumber == circ.Barnumber && this.Bar_ind == circ.Bar_ind && this.Barpos == circ.Barpos && this.Hook_ind == circ.Hook_ind && this.Hook_Pos == circ.Hook_Pos && this.Hook_flip == circ.Hook_flip && this.Hook_Angle == circ.Hook_Angle;
+            // The list fields are compared by their contents, element by element.
+            return this.Barnumber == circ.Barnumber && this.Bar_ind == circ.Bar_ind && this.Barpos.SequenceEqual(circ.Barpos) && this.Hook_ind.SequenceEqual(circ.Hook_ind) && this.Hook_Pos.SequenceEqual(circ.Hook_Pos) && this.Hook_flip.SequenceEqual(circ.Hook_flip) && this.Hook_Angle.SequenceEqual(circ.Hook_Angle);
         }
 
         public object Clone()
