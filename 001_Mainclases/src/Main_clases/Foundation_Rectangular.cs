@@ -172,7 +172,7 @@ namespace Main_clases
                         Points p1old = p1;
                         // Each earlier bar on the same side steps the end in by one dist_offset
                         // past the cover, so bars at one side don't overlap.
-                        p1 = new Points(p1_cover_L + cover + dist_offset * Long_rebar_L_side[i], p1.PsY);
+                        p1 = new Points(p1_cover_L + cover + dist_offset * (Long_Rebar_Line[i] + Long_rebar_L_side[i]), p1.PsY);
                         double p2_new_Y = p1.PsY;
                         // Half the end shift moves the midpoint; both ends' halves add up to the
                         // total change in Long_Rebar_Pos.
@@ -190,7 +190,7 @@ namespace Main_clases
                         }
                         ind_line -= Long_Rebar_Line[i];
                         Points p2old = p2;
-                        p2 = new Points(p2_cover_R - cover - dist_offset * Long_rebar_R_side[i], p2.PsY);
+                        p2 = new Points(p2_cover_R - cover - dist_offset * (Long_Rebar_Line[i] + Long_rebar_R_side[i]), p2.PsY);
                         double p2_new_Y = p2.PsY;
                         delta = (p2 - p2old) / 2 + delta;
                     }
@@ -532,7 +532,7 @@ namespace Main_clases
             }
             else
             {
-                L_Corner = 0;
+                L_Corner = Long_rebar_L_side.Where((s, k) => k != ind).DefaultIfEmpty(-1).Max() + 1;
             }
             if (Long_rebar_R_side.Max() > 0)
             {
@@ -548,7 +548,7 @@ namespace Main_clases
             }
             else
             {
-                R_Corner = 0;
+                R_Corner = Long_rebar_R_side.Where((s, k) => k != ind).DefaultIfEmpty(-1).Max() + 1;
             }
             
             // The side lists are trimmed last because the renumbering above still reads the
