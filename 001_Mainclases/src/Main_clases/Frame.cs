@@ -58,6 +58,11 @@ namespace Main_clases
             Angle = angle;
             Cardinal_point = insertion_point;
             Offset1X = offset1.PsX;
+            Offset1Y = offset1.PsY;
+            Offset1Z = offset1.PsZ;
+            Offset2X = offset2.PsX;
+            Offset2Y = offset2.PsY;
+            Offset2Z = offset2.PsZ;
             StiffTransform = stiff_transform;
             LenghtoffsetI = leng_O1;
             LenghtoffsetJ = leng_O2;
