@@ -228,8 +228,8 @@ namespace Main_clases
             Points B = new Points(-Width / 2 + Cover_L, -Height / 2 + Cover_B, true);
             Points C = new Points(Width / 2 - Cover_R, -Height / 2 + Cover_B, true);
             Points D = new Points(Width / 2 - Cover_R, +Height / 2 - Cover_T, true);
-            // cBot and cTop are passed in the opposite order from the other overloads.
-            this.Rect_Rebar = new Rect_Rebar(A, B, C, D, corner_top_bar_ind, corner_bot_bar_ind, torsion_bar_ind, edge_top_bar_ind, edge_bot_bar_ind, cBot, cTop, cTorsion, tie_bar_ind);
+            // cTop and cBot are passed in the same order as the other overloads.
+            this.Rect_Rebar = new Rect_Rebar(A, B, C, D, corner_top_bar_ind, corner_bot_bar_ind, torsion_bar_ind, edge_top_bar_ind, edge_bot_bar_ind, cTop, cBot, cTorsion, tie_bar_ind);
             Set_Quantity();
         }
         
