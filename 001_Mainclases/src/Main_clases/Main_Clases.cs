@@ -122,20 +122,22 @@ namespace Main_clases
         /// </summary>
         public void Change_Angles(double A1, double A2)
         {
-            Long -= (Detailing.configuration.rebars[Rebar_ind].Bd_L + Detailing.configuration.rebars[Rebar_ind].Diam) * Math.PI * (Angle1 + Angle2) / 360;
+            Long -= Detailing.configuration.rebars[Rebar_ind].Bd_L * Math.PI * (Angle1 + Angle2) / 360;
             // An end that goes from no hook to a hook gets the default SE_L length. An end whose
             // angle goes back to zero keeps its hook length.
             if(Angle1 == 0 && A1 != 0)
             {
+                Long += Detailing.configuration.rebars[Rebar_ind].SE_L - Math.Abs(Lenght_Hook1);
                 Lenght_Hook1 = Detailing.configuration.rebars[Rebar_ind].SE_L;
             }
             if (Angle2 == 0 && A2 != 0)
             {
+                Long += Detailing.configuration.rebars[Rebar_ind].SE_L - Math.Abs(Lenght_Hook2);
                 Lenght_Hook2 = Detailing.configuration.rebars[Rebar_ind].SE_L;
             }
             Angle1 = A1;
             Angle2 = A2;
-            Long += (Detailing.configuration.rebars[Rebar_ind].Bd_L + Detailing.configuration.rebars[Rebar_ind].Diam) * Math.PI * (Angle1 + Angle2) / 360;
+            Long += Detailing.configuration.rebars[Rebar_ind].Bd_L * Math.PI * (Angle1 + Angle2) / 360;
             Vol = Long * Detailing.configuration.rebars[Rebar_ind].Area;
             UpdateShowname();
         }
@@ -315,7 +317,7 @@ namespace Main_clases
         /// </summary>
         public bool Equals(Long_Rebar_ Rebar)
         {
-            if (Math.Abs(Lenght_Hook1) == Math.Abs(Rebar.Lenght_Hook1) || Math.Abs(Lenght_Hook1) == Math.Abs(Rebar.Lenght_Hook2))
+            if ((Math.Abs(Lenght_Hook1) == Math.Abs(Rebar.Lenght_Hook1) && Math.Abs(Lenght_Hook2) == Math.Abs(Rebar.Lenght_Hook2)) || (Math.Abs(Lenght_Hook1) == Math.Abs(Rebar.Lenght_Hook2) && Math.Abs(Lenght_Hook2) == Math.Abs(Rebar.Lenght_Hook1)))
             {
                 if (Math.Abs(Lenght_Hook2) == Math.Abs(Rebar.Lenght_Hook1) || Math.Abs(Lenght_Hook2) == Math.Abs(Rebar.Lenght_Hook2))
                 {
