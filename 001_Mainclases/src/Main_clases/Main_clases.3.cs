@@ -196,14 +196,14 @@ namespace Main_clases
 
         public static int Get_detailing_point_ind(string name) { return Data_Static.points.FindIndex(p => p.Name == name); }
         /// <summary>
-        /// Exact match between stored doubles and the float components. Returns -1 when nothing
-        /// matches.
+        /// Exact match between stored coordinates narrowed to float and the float components.
+        /// Returns -1 when nothing matches.
         /// </summary>
-        public static int Get_detailing_point_ind(Vector3 po) { return Data_Static.points.FindIndex(p => p.PsX == po.x && p.PsY == po.y && p.PsZ == po.z); }
+        public static int Get_detailing_point_ind(Vector3 po) { return Data_Static.points.FindIndex(p => (float)p.PsX == po.x && (float)p.PsY == po.y && (float)p.PsZ == po.z); }
         /// <summary>
         /// The point must exist. Otherwise the index is -1 and the list access throws.
         /// </summary>
-        public static string Get_detailing_point_name(Vector3 po) { return Data_Static.points[Data_Static.points.FindIndex(p => p.PsX == po.x && p.PsY == po.y && p.PsZ == po.z)].Name; }
+        public static string Get_detailing_point_name(Vector3 po) { return Data_Static.points[Data_Static.points.FindIndex(p => (float)p.PsX == po.x && (float)p.PsY == po.y && (float)p.PsZ == po.z)].Name; }
         public static double Distance(Points p1, Points p2) { return (p2 - p1).Modulus(); }
         /// <summary>
         /// Order is max X, Y, Z then min X, Y, Z, seeded so any real coordinate replaces them.
