@@ -31,6 +31,8 @@ namespace Mainclases.Tests
             List<Points> corners = new List<Points> { new Points(0, 0), new Points(1, 0), new Points(1, 0.6), new Points(0, 0.6) };
             Poly_Rebar p = new Poly_Rebar(corners, 0.04, 2, 4, 3, 0.15);
             Assert.All(p.Edge_barpos, e => Assert.NotEmpty(e));
+            // No two bars along a side lie farther apart than the 0.15 asked for.
+            for (int a = 0; a < 4; a++) Assert.True(Points.Distance(p.Corner_barpos[a], p.Edge_barpos[a][0]) <= 0.15);
             p.Create_Tie(0, 0, 0, 1, 2, 1, 2, 0, 2);
             p.Create_Hook(1, 0, 3, 0, 2);
             Assert.Single(p.Tie_ind);

@@ -423,11 +423,11 @@ namespace Main_clases
                 if (i>0)
                 {
                     // Edge bar count per side is the corner-to-corner length over spacing, rounded
-                    // up, and counts both corner bars; e.g. 950 / 200 gives 5, so 3 bars lie
-                    // between the corners.
+                    // up, plus one, and counts both corner bars; e.g. 950 / 200 gives 6, so 4 bars
+                    // lie between the corners.
                     do2 = UnityEngine.Vector2.Distance(Corner_barpos[i - 1], Corner_barpos[i]);
                     do2 = do2 / spacing[i-1];
-                    do2  = Math.Ceiling(do2);
+                    do2  = Math.Ceiling(do2) + 1;
                     Edge_bar_number.Add((int)do2);
                 }
                 
@@ -437,7 +437,7 @@ namespace Main_clases
             // Corner_barpos by side index.
             do2 = UnityEngine.Vector2.Distance(Corner_barpos.Last(), Corner_barpos[0]);
             do2 = do2/spacing.Last();
-            do2 = Math.Ceiling(do2);
+            do2 = Math.Ceiling(do2) + 1;
             Edge_bar_number.Add((int)do2);
 
             Create_all_edges();
@@ -467,13 +467,13 @@ namespace Main_clases
 
         /// <summary>
         /// Places the intermediate bars evenly along each side; a count of 2 or less adds no bars.
-        /// The area uses the same count, so a count below 2 subtracts area.
+        /// The area uses the same count, and a count below 2 adds no area.
         /// </summary>
         public void Create_all_edges() // crea los puntos de los ejes de fierro de arista usando los puntos de los vertices
         {
             for (int a=0;a< Corner_barpos.Count;a++)
             {
-                Reinforce_area += Detailing.configuration.rebars[Edge_bar_ind[a]].Area * ((Edge_bar_number[a] - 2));
+                Reinforce_area += Detailing.configuration.rebars[Edge_bar_ind[a]].Area * Math.Max(Edge_bar_number[a] - 2, 0);
                 Edge_barpos.Add(new List<Points> {  });
                 Points pos0 = Corner_barpos[a];
                 Points vec;
