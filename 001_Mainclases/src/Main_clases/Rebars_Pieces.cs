@@ -22,7 +22,7 @@ namespace Main_clases
 
         public void Delete_Tie_Rectangular(int ind)
         {
-            tie_Rebar_Rectangulars.RemoveAt(ind);
+            tie_Rebar_Rectangulars[ind] = default(Tie_Rebar_rectangular);
 
         }
 
@@ -37,7 +37,7 @@ namespace Main_clases
 
         public void Delete_Tie_circular(int ind)
         {
-            Tie_Rebar_circular.RemoveAt(ind);
+            Tie_Rebar_circular[ind] = default(Tie_Rebar_circular);
 
         }
 
@@ -50,7 +50,7 @@ namespace Main_clases
 
         public void Delete_Hook_Rebar(int ind)
         {
-            hook_Rebar_s.RemoveAt(ind);
+            hook_Rebar_s[ind] = default(Hook_Rebar_);
 
         }
 
@@ -64,13 +64,9 @@ namespace Main_clases
             return ind;
         }
 
-        /// <summary>
-        /// Removing an entry shifts every later index, so indices that owners still hold will point
-        /// to the wrong pieces.
-        /// </summary>
         public void Delete_Long_Rebar_(int ind)
         {
-            long_Rebar_s.RemoveAt(ind);
+            long_Rebar_s[ind] = default(Long_Rebar_);
 
         }
 
