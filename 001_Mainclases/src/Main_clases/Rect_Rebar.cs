@@ -138,12 +138,12 @@ namespace Main_clases
             areatemp = Reinforce_area;
             // Area added by this edge, measured against areatemp, is booked as bottom
             // reinforcement.
-            Create_Edge(Corner_barpos[1], Corner_barpos[2], edge_bot_bar_ind, Number_Edge_Top_Bars);
+            Create_Edge(Corner_barpos[1], Corner_barpos[2], edge_bot_bar_ind, Number_Edge_Bot_Bars);
             Reinforce_area_Bot += Reinforce_area - areatemp;
             Create_Edge(Corner_barpos[3], Corner_barpos[2], torsion_bar_ind, NumberTorsion2Bars);
             areatemp = Reinforce_area;
             // Area added by this edge is booked as top reinforcement.
-            Create_Edge(Corner_barpos[0], Corner_barpos[3], edge_top_bar_ind, Number_Edge_Bot_Bars);
+            Create_Edge(Corner_barpos[0], Corner_barpos[3], edge_top_bar_ind, Number_Edge_Top_Bars);
             Reinforce_area_Top += Reinforce_area - areatemp;
 
             // Volumes are rebuilt from the unique lists rather than accumulated.
@@ -1259,6 +1259,16 @@ namespace Main_clases
             int indexHookUniqu = Hook_Unique.IndexOf(hookRebar);
 
             Hook_volum -= Hook_Unique[indexHookUniqu].Vol;
+            double areaChange = configuration.rebars[rebarIndex].Area - configuration.rebars[hookRebar.Rebar_ind].Area;
+            double temp_angle = Hook_Angle[indexHook];
+            if (Math.Abs(temp_angle) % Math.PI < Math.PI / 4 || Math.Abs(temp_angle) % Math.PI > Math.PI * .75)
+            {
+                Tie_area_Dir3 += areaChange;
+            }
+            else
+            {
+                Tie_area_Dir2 += areaChange;
+            }
 
             if (Hook_Unique_repeated[indexHookUniqu] == 1)
             {
