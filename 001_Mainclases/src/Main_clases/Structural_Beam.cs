@@ -667,8 +667,8 @@ namespace Main_clases
                     td.Set_start();
                     if (Data_Static.Frames[ind].Concrete_Beam_Results.Location.Count > 0)
                     {
-                        errores = Data_Static.Frames[ind].Concrete_Beam_Results.Errors;
-                        warning = Data_Static.Frames[ind].Concrete_Beam_Results.Warnings;
+                        errores.AddRange(Data_Static.Frames[ind].Concrete_Beam_Results.Errors);
+                        warning.AddRange(Data_Static.Frames[ind].Concrete_Beam_Results.Warnings);
                         // When this frame's first station coincides with the previous frame's last
                         // one, the two are merged by maximum. This keeps AR_Loc free of duplicate
                         // locations. The Min_Quantity floor applies only to top and bottom area.
@@ -989,6 +989,9 @@ namespace Main_clases
                     {
                         p_ini = p_L[p_ind];
                     }
+                    Create_Torsion_Rebars(new Points(p_ini, 0, true),
+                    new Points(p_R[p_ind], 0, true),
+                    f7, f8 * 2, Sections[k].Height);
                     k++;
                     // mult_4 is the share of the torsion steel assigned to the side faces,
                     // height/(height + width).
@@ -998,9 +1001,6 @@ namespace Main_clases
                     Tors_Area_sum = configuration.rebars[f7].Area;
                     Afc2 = Tors_Area_sum * f8 * 2;
 
-                    Create_Torsion_Rebars(new Points(p_ini, 0, true),
-                    new Points(p_R[p_ind], 0, true),
-                    f7, f8 * 2, Sections[k].Height);
                     p_ini = p_L[p_ind];
                 }
                 if (ARTorsion[i] * mult_4 > Afc2)
@@ -1270,6 +1270,8 @@ namespace Main_clases
                 {
                     p_mult_ind++;
                     p_mult_ind1++;
+                    first_tie_dist = true;
+                    last_tie_dist = true;
                     // Stops when there are more spans than tie distributions.
                     if (tie_Distributions.Count <= p_mult_ind)
                     {
@@ -1453,7 +1455,7 @@ namespace Main_clases
                         Points p1_0 = p1;
                         // The anchored end sits at the beam end plus cover plus its stacking
                         // offset.
-                        p1 = new Points(p_L[0] + cover + offset_rebar * Long_rebar_L_side[i], p1.PsY, true);
+                        p1 = new Points(p_L[0] + cover + offset_rebar * (Long_Rebar_Line[i] + Long_rebar_L_side[i]), p1.PsY, true);
                         dif1 = (p1 - p1_0) / 2f;
                     }
                     else
@@ -1514,7 +1516,7 @@ namespace Main_clases
                         }
                         index0 -= Long_Rebar_Line[i];
                         Points p1_0 = p2;
-                        p2 = new Points(p_R.Last() - cover - offset_rebar * Long_rebar_R_side[i], p2.PsY, true);
+                        p2 = new Points(p_R.Last() - cover - offset_rebar * (Long_Rebar_Line[i] + Long_rebar_R_side[i]), p2.PsY, true);
                         dif1 = ((p2 - p1_0) / 2f) + dif1;
                     }
                     else
@@ -2825,7 +2827,7 @@ namespace Main_clases
                 Long_rebar_Main_line.RemoveAt(ind);
             }
             // Renumbers the stacking orders above the removed one so they stay contiguous, then
-            // resets the corner counter.
+            // sets the corner counter to the next free slot.
             if (Long_rebar_L_side.Max() > 0)
             {
                 if (Long_rebar_L_side[ind] != -1)
@@ -2841,7 +2843,7 @@ namespace Main_clases
             }
             else
             {
-                L_Corner = 0;
+                L_Corner = Long_rebar_L_side.Where((s, k) => k != ind).DefaultIfEmpty(-1).Max() + 1;
             }
             if (Long_rebar_R_side.Max() > 0)
             {
@@ -2858,7 +2860,7 @@ namespace Main_clases
             }
             else
             {
-                R_Corner = 0;
+                R_Corner = Long_rebar_R_side.Where((s, k) => k != ind).DefaultIfEmpty(-1).Max() + 1;
             }
             Long_rebar_L_side.RemoveAt(ind);
             Long_rebar_R_side.RemoveAt(ind);
