@@ -172,6 +172,10 @@ namespace Main_clases
                     temp_point2.Clear();
                     temp_point2.Add(new Points(wid, Pi.PsY, true));
                 }
+                if (temp_point1.Count == 0)
+                    temp_point1.Add(new Points(-wid, Pi.PsY, true));
+                if (temp_point2.Count == 0)
+                    temp_point2.Add(new Points(wid, Pi.PsY, true));
                 // A beam on either side closes both faces at its soffit and starts fresh runs; the
                 // next segment reopens them from its own bottom point.
                 if (beam_h1 > 0 || beam_h2 > 0)
