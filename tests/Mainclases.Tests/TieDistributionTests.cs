@@ -1,5 +1,6 @@
 using System.Collections.Generic;
 using System.Linq;
+using System.Threading.Tasks;
 using Main_clases;
 using Xunit;
 
@@ -31,6 +32,15 @@ namespace Mainclases.Tests
             Tie_distribution t = new Tie_distribution(type, 0.3, 0.3, 0.25, 0.5, 0.5, 2, 2, 2);
             t.TripleLine(3.0, 0.05, 0.05, true);
             Assert.Equal(new[] { s0, s1, s0 }, new[] { t.S1, t.S2, t.S3 });
+        }
+
+        [Fact]
+        public void ZeroEndSpacingStillEndsTheLayout()
+        {
+            Workspace.Reset();
+            Tie_distribution t = new Tie_distribution(1, 0.2, 0.25, 0, 0.5, 0.5, 2, 2, 2);
+            Assert.True(Task.Run(() => t.TripleLine(3.0, 0.05, 0.05, false)).Wait(5000));
+            Assert.Equal(2.95, t.Tie_Pos.Max(), 9);
         }
 
         [Fact]

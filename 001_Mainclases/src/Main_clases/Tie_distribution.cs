@@ -231,6 +231,7 @@ namespace Main_clases
                     Iend = Math.Round(end, 3);
                     tie_pos.Add(Iend);
                     quantity++;
+                    if (s_1 <= 0) { break; }
                 }
                 quantity_trip.Add(quantity);
                 quantity = 0;
@@ -241,6 +242,7 @@ namespace Main_clases
                     Jend = Math.Round(end, 3);
                     tie_pos.Add(Lenght - Jend);
                     quantity++;
+                    if (s_3 <= 0) { break; }
                 }
                 quantity_trip.Add(quantity);
                 quantity = 0;
