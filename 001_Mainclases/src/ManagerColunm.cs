@@ -209,8 +209,8 @@ public class ManagerColunm : MonoBehaviour
             Transform collider = new GameObject("Collision(" + i + ")").transform;
             collider.gameObject.AddComponent<BoxCollider>();
             collider.gameObject.AddComponent<SelectCollisionIndex>().index = i;
-            // The horizontal position is fixed at half of 0.6, not at the real column width.
-            collider.position = new Points(width, po2.PsY, true);
+            // Centered on the column axis, halfway between the two end points of the segment.
+            collider.position = new Points(0, (po1.PsY + po2.PsY) / 2, true);
 
             collider.localScale = new Vector2(1, Vector3.Distance(po1, po2));
 
