@@ -62,6 +62,14 @@ public class SendAndRecieve : MonoBehaviour
             }
             catch (Exception)
             {
+                if (msg != null)
+                {
+                    SendtextToSever("Error");
+                }
+                else if (!clientelisten.IsConnected)
+                {
+                    return;
+                }
             }
 
             

@@ -83,6 +83,10 @@ namespace Mainclases.Tests
             Assert.Equal("Error", pipes.Send(dir + "|save unity"));
             Assert.Equal("SavedModel", pipes.Send(moved + "|save unity"));
             Assert.True(File.Exists(moved));
+            // A line shorter than the model path is still answered.
+            Task<string> reply = Task.Run(() => pipes.Send("x"));
+            Assert.True(reply.Wait(5000));
+            Assert.Equal("Error", reply.Result);
         }
 
         [Fact]
