@@ -438,6 +438,10 @@ public class StruturalBeam : MonoBehaviour
                     list.Add(item);
                     fff.Add(beam.tie_Distributions[j].Text2);
                 }
+                else
+                {
+                    fff.Add(beam.tie_Distributions[j].Text2);
+                }
                 if (!list.Contains(item2))
                 {
                     fff.Add(beam.tie_Distributions[j].Text3);
