@@ -490,11 +490,10 @@ public class WallSections : MonoBehaviour
                     // -----edge
                     CreateEdge(Detailing.Data_Static.frame_Sections.Rectangulars[index].Rect_Rebar.Edge_barpos, Detailing.Data_Static.frame_Sections.Rectangulars[index].Rect_Rebar.Edge_bar_ind, countainer);
 
-                    if (selectObj == null)
+                    if (selectObj == null && Detailing.Data_Static.frame_Sections.Rectangulars[index].Rect_Rebar.Tie_ind.Count > 0)
                     {
-                        // This only runs when nothing is selected. It preselects the rebar
-                        // dropdown with the first tie's rebar, so Tie_ind must hold at least one
-                        // tie here.
+                        // This only runs when nothing is selected and at least one tie exists. It
+                        // preselects the rebar dropdown with the first tie's rebar.
                         indexRebar.value = Detailing.Data_Static.rebars_Pieces.tie_Rebar_Rectangulars[Detailing.Data_Static.frame_Sections.Rectangulars[index].Rect_Rebar.Tie_ind[0]].Rebar_ind;
                     }
 
@@ -550,7 +549,7 @@ public class WallSections : MonoBehaviour
 
                         CreateRebarCircle(Detailing.Data_Static.frame_Sections.Rectangulars[index].Circ_Rebar.Barpos, Detailing.Data_Static.frame_Sections.Rectangulars[index].Circ_Rebar.Bar_ind, countainer);
 
-                        if (selectObj == null)
+                        if (selectObj == null && Detailing.Data_Static.frame_Sections.Rectangulars[index].Circ_Rebar.Tie_ind.Count > 0)
                         {
                             indexRebar.value = Detailing.Data_Static.rebars_Pieces.Tie_Rebar_circular[Detailing.Data_Static.frame_Sections.Rectangulars[index].Circ_Rebar.Tie_ind[0]].Rebar_ind;
                         }
@@ -620,7 +619,7 @@ public class WallSections : MonoBehaviour
                     // -----edge
                     CreateEdge(Detailing.Data_Static.frame_Sections.Circular[index].Rect_Rebar.Edge_barpos, Detailing.Data_Static.frame_Sections.Circular[index].Rect_Rebar.Edge_bar_ind, countainer);
 
-                    if (selectObj == null)
+                    if (selectObj == null && Detailing.Data_Static.frame_Sections.Circular[index].Rect_Rebar.Tie_ind.Count > 0)
                     {
                         indexRebar.value = Detailing.Data_Static.rebars_Pieces.tie_Rebar_Rectangulars[Detailing.Data_Static.frame_Sections.Circular[index].Rect_Rebar.Tie_ind[0]].Rebar_ind;
                     }
@@ -672,7 +671,7 @@ public class WallSections : MonoBehaviour
                         // --- Corner
 
                         CreateRebarCircle(Detailing.Data_Static.frame_Sections.Circular[index].Circ_Rebar.Barpos, Detailing.Data_Static.frame_Sections.Circular[index].Circ_Rebar.Bar_ind, countainer);
-                        if (selectObj == null)
+                        if (selectObj == null && Detailing.Data_Static.frame_Sections.Circular[index].Circ_Rebar.Tie_ind.Count > 0)
                         {
                             indexRebar.value = Detailing.Data_Static.rebars_Pieces.Tie_Rebar_circular[Detailing.Data_Static.frame_Sections.Circular[index].Circ_Rebar.Tie_ind[0]].Rebar_ind;
                         }
