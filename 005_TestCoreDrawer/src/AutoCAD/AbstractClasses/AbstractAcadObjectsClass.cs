@@ -131,7 +131,7 @@ namespace TestCoreDrawer.AutoCAD.AbstractClasses
 
             try
             {
-                foreach (var item in ListedClasses.Values)
+                foreach (var item in (ListedClasses ?? new Dictionary<string, MM>()).Values)
                 {
                     mm.Add(item);
                 }
