@@ -1,7 +1,7 @@
 namespace TestCoreDrawer.AutoCAD.Enums
 {
     /// <summary>
-    /// Implicit values follow declaration order, with acByBlock at 0 and acByLayer at 8.
+    /// Implicit values follow declaration order, with acByBlock at 0; acByLayer is explicitly 256.
     /// </summary>
     public enum AcColor
     {
@@ -13,6 +13,6 @@ namespace TestCoreDrawer.AutoCAD.Enums
         acBlue,
         acMagenta,
         acWhite,
-        acByLayer
+        acByLayer = 256
     }
 }
