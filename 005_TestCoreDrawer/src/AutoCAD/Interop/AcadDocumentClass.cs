@@ -71,9 +71,9 @@ namespace TestCoreDrawer.AutoCAD.Interop
         /// The late-bound return value is converted to the wrapper type at run time; a failure here
         /// surfaces as a runtime binder exception, not a compile error.
         /// </summary>
-        public virtual AcadDocumentClass Import(string FileName, object InsertionPoint, double ScaleFactor) => acadLinkBase.Import(FileName, InsertionPoint, ScaleFactor);
+        public virtual AcadDocumentClass Import(string FileName, object InsertionPoint, double ScaleFactor) => new AcadDocumentClass(acadLinkBase.Import(FileName, InsertionPoint, ScaleFactor));
 
-        public virtual AcadDocumentClass New(string TemplateName) => acadLinkBase.New(TemplateName);
+        public virtual AcadDocumentClass New(string TemplateName) => new AcadDocumentClass(acadLinkBase.New(TemplateName));
 
         public virtual void PurgeAll() { acadLinkBase.PurgeAll(); }
 
