@@ -331,7 +331,7 @@ namespace TestCoreDrawer.AutoCAD.Tables
         {
             // This inserts with the tFileName value as the password argument, then re-fetches the
             // reference through its handle from the active document before writing template data.
-            var blockRef = InsertBlock(info.tInsPoint, info.tBlockName, 1, 1, 1, 0, info.tFileName);
+            var blockRef = InsertBlock(DrawingUtilities.PointToAcadPt(info.tInsPoint), info.tBlockName, 1, 1, 1, 0, info.tFileName);
             blockRef.Visible = true;
             var id = blockRef.Handle;
             // The template data is written to the object found by handle, not to the reference
