@@ -25,6 +25,6 @@ namespace TestCoreDrawer.AutoCAD.AbstractClasses
         /// <summary>
         /// Reference to the currently linked Object with AutoCAD
         /// </summary>
-        protected dynamic acadLinkBase;
+        protected internal dynamic acadLinkBase;
     }
 }

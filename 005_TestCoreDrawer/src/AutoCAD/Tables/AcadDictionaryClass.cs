@@ -32,7 +32,7 @@ namespace TestCoreDrawer.AutoCAD.Tables
         }
         public string GetName(AcadObjectClass Object)
         {
-            return acadLinkBase.GetName(Object);
+            return acadLinkBase.GetName(Object.acadLinkBase);
         }
         public AcadObjectClass GetObject(string Name)
         {
@@ -55,7 +55,7 @@ namespace TestCoreDrawer.AutoCAD.Tables
         }
         public void Replace(string OldName, AcadObjectClass pObj)
         {
-            acadLinkBase.Replace(OldName, pObj);
+            acadLinkBase.Replace(OldName, pObj.acadLinkBase);
         }
     }
 }
