@@ -10,11 +10,11 @@ namespace TestCoreDrawer.AutoCAD.Tables
         }
 
         /// <summary>
-        /// The line type is always loaded from the standard metric line-type file, acadiso.lin.
+        /// The line type is loaded from the given line-type file.
         /// </summary>
         public void Load(string name, string file)
         {
-            acadLinkBase.Load(name, "acadiso.lin");
+            acadLinkBase.Load(name, file);
         }
     }
 }
