@@ -84,6 +84,6 @@ namespace TestCoreDrawer.AutoCAD.Tables
         public virtual double Width { get { return acadLinkBase.Width; } 
             set { acadLinkBase.Width = value; 
             } }
-        public virtual void SetView(AcadViewClass View) { acadLinkBase.SetView(View); }
+        public virtual void SetView(AcadViewClass View) { acadLinkBase.SetView(View.acadLinkBase); }
     }
 }
