@@ -138,10 +138,10 @@ namespace TestCoreDrawer.JalneRia
                 // anonymous copy.
                 string acadBlockName = tempAcadBlockRef.EffectiveName;
 
-                // Two nested blocks with the same name make Add throw; an unknown name only shows
+                // Two nested blocks with the same name share one entry; an unknown name only shows
                 // a message box and is skipped.
                 if (templatesCollection.ContainsKey(acadBlockName))
-                    templatesFamiliy.Add(acadBlockName, templatesCollection[acadBlockName]);
+                    templatesFamiliy[acadBlockName] = templatesCollection[acadBlockName];
                 else
                     MessageBox.Show("No existe la clave: " + acadBlockName + " en la colección de Templates  " );
 
