@@ -64,7 +64,7 @@ namespace TestCoreDrawer.Tests
             Assert.Equal(new[] { (10, 0), (0, 10), (-10, 0), (0, -10) }, round.Select(b => ((int)Math.Round(b.Po.X), (int)Math.Round(b.Po.Y))));
             Assert.Equal(new[] { 0, 1, 2, 3 }, round.Select(b => b.INDEX));
             Assert.Equal(new[] { (-10f, -10f), (0f, -10f), (10f, -10f), (10f, 0f), (10f, 10f) }, rect.Select(b => (b.Po.X, b.Po.Y)));
-            Assert.Equal(new[] { 16.0, 16, 16, 12, 12 }, rect.Select(b => b.BAR_L));
+            Assert.Equal(new[] { 20.0, 16, 20, 12, 20 }, rect.Select(b => b.BAR_L));
             Assert.Equal(new[] { 1, 2, 3, 4, 5 }, rect.Select(b => b.INDEX));
         }
 

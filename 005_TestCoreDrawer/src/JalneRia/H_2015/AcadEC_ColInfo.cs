@@ -194,7 +194,7 @@ namespace TestCoreDrawer.JalneRia.H_2015
             // First the X Long bars
             for (int Count = 1; Count < NbarsX + 1; Count++)
             {
-                BarInfo.BAR_L = BarDiaX;
+                BarInfo.BAR_L = (Count == 1 || Count == NbarsX) ? BarDiaCorner : BarDiaX;
                 BarInfo.INDEX = Count;
                 BarInfo.CODE = "";
                 BarInfo.Po.X = MainPoint.X + (float)(IncrementValueX * (Count-1));
@@ -204,7 +204,7 @@ namespace TestCoreDrawer.JalneRia.H_2015
             // Second the Y LOng Bars
             for (int Count = 1; Count < NbarsY; Count++)
             {
-                BarInfo.BAR_L = BarDiaY;
+                BarInfo.BAR_L = (Count == NbarsY - 1) ? BarDiaCorner : BarDiaY;
                 BarInfo.INDEX = Count + NbarsX;
                 BarInfo.CODE = "";
                 BarInfo.Po.X = MainPoint.X + (float)(wwidth);
