@@ -137,9 +137,9 @@ namespace TestCoreDrawer.ZenneVik
             // -----------------------
             AcadLineClass boltLine;
             AcadLineClass lineA = (AcadLineClass)element;
-            // The second line is offset by the total support length, and the bolt line runs
+            // The second line is offset by the bolt length, and the bolt line runs
             // between matching ends of the two lines.
-            AcadLineClass lineB = lineA.Offset(-StabLength);
+            AcadLineClass lineB = lineA.Offset(-BoltInfo.Length);
 
             if (isCounterClockWise)
             {
@@ -162,11 +162,18 @@ namespace TestCoreDrawer.ZenneVik
             AcadBoltInfo boltInfo = new AcadBoltInfo();
             boltInfo.Length = BoltInfo.Length;
             boltInfo.Separation = BoltInfo.Separation;
-            // The bolt count is taken over the whole line length, not the length left after the
-            // offset.
-            boltInfo.NoBolts = AcadStabAnchorInfo.GetNoBolts(lineA.Length, boltInfo.Separation);
+            // The bolt count is taken over the length left after the offset.
+            boltInfo.NoBolts = AcadStabAnchorInfo.GetNoBolts(lineA.Length - deltaSegment, boltInfo.Separation);
 
             AcadStabAnchorInfo anchorInfo = new AcadStabAnchorInfo(lineA.Length - deltaSegment, boltInfo);            
+
+            AnchorageElements = new List<AcadEntityClass>();
+            for (int i = 0; i < anchorInfo.BoltInfo.NoBolts; i++)
+            {
+                AcadLineClass bolt = boltLine.Offset(alignmenScalar * i * anchorInfo.BoltInfo.Separation);
+                bolt.Layer = Layer;
+                AnchorageElements.Add(bolt);
+            }
 
             // The offset for the next element is the separation minus the leftover, so spacing
             // stays even across joints. Example: separation 1.5 and leftover 0.5 mean the next
@@ -197,9 +204,8 @@ namespace TestCoreDrawer.ZenneVik
                 // The count uses only the arc length after the offset.
                 boltInfo.NoBolts = AcadStabAnchorInfo.GetNoBolts(arcA.ArcLength - deltaSegment, boltInfo.Separation);
 
-                // The angles are computed on the full arc length, so OuterSegment here includes
-                // the offset part.
-                AcadStabArcAnchorInfo anchorInfo = new AcadStabArcAnchorInfo(arcA.Radius, arcA.ArcLength, boltInfo);                
+                // The angles are computed on the arc length left after the offset.
+                AcadStabArcAnchorInfo anchorInfo = new AcadStabArcAnchorInfo(arcA.Radius, arcA.ArcLength - deltaSegment, boltInfo);                
                                
                 // Para la inserción del bloque de 'anclaje base'; trabaja con elementos lineales no circunferenciales
                 PointF pointA = new PointF();
@@ -209,24 +215,28 @@ namespace TestCoreDrawer.ZenneVik
                 {
                     alignmenScalar = 1;
                     // The start is trimmed by the offset turned into an angle (length / radius).
-                    // This changes arcA itself, which is the stabilisation element.
+                    // The original angle is restored once the bolt points are taken.
+                    double startAngle = arcA.StartAngle;
                     arcA.StartAngle = arcA.StartAngle + alignmenScalar * deltaSegment / arcA.Radius;
                     // The arc offset by bolt length gives the outer end point of the bolt.
                     AcadArcClass arcB = arcA.Offset(BoltInfo.Length);
 
                     pointA = arcA.StartPoint;
                     pointB = arcB.StartPoint;
+                    arcA.StartAngle = startAngle;
                 }
                 else
                 {
                     alignmenScalar = -1;
                     // For clockwise traversal the end is trimmed instead, and the first bolt sits
                     // at the new end.
+                    double endAngle = arcA.EndAngle;
                     arcA.EndAngle = arcA.EndAngle + alignmenScalar * deltaSegment / arcA.Radius;
                     AcadArcClass arcB = arcA.Offset(BoltInfo.Length);
 
                     pointA = arcA.EndPoint;
                     pointB = arcB.EndPoint;
+                    arcA.EndAngle = endAngle;
                 }
 
                 AcadLineClass lineA = new AcadLineClass(pointA, pointB);
