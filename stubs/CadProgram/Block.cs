@@ -130,6 +130,13 @@ namespace CadProgram
         public object AddDimAligned(object ExtLine1Point, object ExtLine2Point, object TextPosition) =>
             Dim("Aligned", G.Pt(TextPosition), G.Pt(ExtLine1Point), G.Pt(ExtLine2Point));
 
+        public object AddDimRotated(object ExtLine1Point, object ExtLine2Point, object DimLineLocation, object RotationAngle)
+        {
+            var dim = (Dimension)Dim("Rotated", G.Pt(DimLineLocation), G.Pt(ExtLine1Point), G.Pt(ExtLine2Point));
+            dim.Dir = new[] { Math.Cos(G.Num(RotationAngle)), Math.Sin(G.Num(RotationAngle)), 0 };
+            return dim;
+        }
+
         public object AddDimRadial(object Center, object ChordPoint, object LeaderLength) =>
             Dim("Radial", G.Pt(ChordPoint), G.Pt(Center), G.Pt(ChordPoint));
 

@@ -215,12 +215,14 @@ namespace CadProgram
         internal override IEnumerable<double[]> Extent() => Loops.SelectMany(l => l.Edges).SelectMany(e => e.Extent());
     }
 
-    /// <summary>Aligned, radial, diametric and 3-point angular dimensions measured from their points.</summary>
+    /// <summary>Aligned, rotated, radial, diametric and 3-point angular dimensions measured from their points.</summary>
     public class Dimension : Entity
     {
         internal string Kind;
         internal List<double[]> Pts;
         internal double[] TextPos;
+        /// <summary>Unit direction a rotated dimension measures along; null for the other kinds.</summary>
+        internal double[] Dir;
         private object style = "Standard";
         public override string ObjectName => "AcDb" + Kind + "Dimension";
 
@@ -234,6 +236,7 @@ namespace CadProgram
         {
             get
             {
+                if (Dir != null) return Math.Abs((Pts[1][0] - Pts[0][0]) * Dir[0] + (Pts[1][1] - Pts[0][1]) * Dir[1]);
                 if (Kind != "3PointAngular") return G.Dist(Pts[0], Pts[1]);
                 double ax = Pts[1][0] - Pts[0][0], ay = Pts[1][1] - Pts[0][1], bx = Pts[2][0] - Pts[0][0], by = Pts[2][1] - Pts[0][1];
                 return Math.Acos(Math.Max(-1, Math.Min(1, (ax * bx + ay * by) / Math.Sqrt((ax * ax + ay * ay) * (bx * bx + by * by)))));
@@ -244,6 +247,10 @@ namespace CadProgram
         {
             Pts = Pts.Select(m.Apply).ToList();
             TextPos = m.Apply(TextPos);
+            if (Dir == null) return;
+            double[] o = m.Apply(new double[3]), d = m.Apply(Dir);
+            double n = G.Dist(o, d);
+            Dir = new[] { (d[0] - o[0]) / n, (d[1] - o[1]) / n, 0 };
         }
 
         internal override IEnumerable<double[]> Extent() => Pts;

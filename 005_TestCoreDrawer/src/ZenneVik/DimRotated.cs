@@ -6,8 +6,7 @@ using TestCoreDrawer.AutoCAD.Interop;
 namespace TestCoreDrawer.ZenneVik
 {
     /// <summary>
-    /// Despite the name, this places an aligned dimension, and RotAngle is stored but not passed to
-    /// AutoCAD.
+    /// Places a rotated dimension, passing RotAngle to AutoCAD as the rotation angle.
     /// </summary>
     public class DimRotated : DimPrimitive
     {
@@ -36,7 +35,7 @@ namespace TestCoreDrawer.ZenneVik
 
                 dynamic modelSpace = AcadApplication.ActiveDocument.ModelSpace;
 
-                dynamic acadObject = modelSpace.AddDimAligned(insStart, insEnd, textInsPoint);
+                dynamic acadObject = modelSpace.AddDimRotated(insStart, insEnd, textInsPoint, RotAngle);
                 acadObject.Layer = "HELPER";
                 AcadHandle = acadObject.Handle;
                 acadObject.Update();

@@ -218,6 +218,11 @@ namespace TestCoreDrawer.AutoCAD.Tables
             return acadLinkBase.AddDimAligned(ExtLine1Point, ExtLine2Point, TextPosition);
         }
 
+        public virtual dynamic AddDimRotated(object ExtLine1Point, object ExtLine2Point, object DimLineLocation, double RotationAngle)
+        {
+            return acadLinkBase.AddDimRotated(ExtLine1Point, ExtLine2Point, DimLineLocation, RotationAngle);
+        }
+
         public virtual dynamic AddDimDiametric(object ChordPoint, object FarChordPoint, double LeaderLength)
         {
             return acadLinkBase.AddDimDiametric(ChordPoint, FarChordPoint, LeaderLength);
