@@ -197,10 +197,6 @@ public class ManagerColunm : MonoBehaviour
         for (int i = 0; i < sc.Uniques.Count; i++)
         {
             int i1 = Data_Static.Frames.FindIndex(f => f.Unique == sc.Uniques[i]);
-            double width = 0.6f;
-
-            width /= 2;
-
             int p1 = Points.Get_detailing_point_ind(Data_Static.Frames[i1].P1);
             int p2 = Points.Get_detailing_point_ind(Data_Static.Frames[i1].P2);
 

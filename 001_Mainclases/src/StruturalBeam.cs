@@ -417,16 +417,16 @@ public class StruturalBeam : MonoBehaviour
         for (int j = 0; j < beam.tie_Distributions.Count; j++)
         {
             List<Vector3> list = new List<Vector3>();
-            List<string> fff = new List<string>();
+            List<string> texts = new List<string>();
             list.Add(new Vector3((float)beam.p_R[j], 0));
             // The dimension text list holds one label per segment between the points in list.
             // LineasMedidaBeam uses text[i-1] for each segment, so the two lists must stay in
             // step.
             if (beam.tie_Distributions[j].Long_C == 0)
             {
-                fff.Add(beam.tie_Distributions[j].Text1);
+                texts.Add(beam.tie_Distributions[j].Text1);
                 list.Add(new Vector3((float)(beam.tie_Distributions[j].Long_I + beam.p_R[j]), 0));
-                fff.Add(beam.tie_Distributions[j].Text3);
+                texts.Add(beam.tie_Distributions[j].Text3);
             }
             else if (beam.tie_Distributions[j].Long_I != 0 || beam.tie_Distributions[j].Long_J != 0)
             {
@@ -434,17 +434,17 @@ public class StruturalBeam : MonoBehaviour
                 Vector3 item2 = new Vector3((float)(beam.p_L[j+1] - beam.tie_Distributions[j].Long_J),0);
                 if (!list.Contains(item))
                 {
-                    fff.Add(beam.tie_Distributions[j].Text1);
+                    texts.Add(beam.tie_Distributions[j].Text1);
                     list.Add(item);
-                    fff.Add(beam.tie_Distributions[j].Text2);
+                    texts.Add(beam.tie_Distributions[j].Text2);
                 }
                 else
                 {
-                    fff.Add(beam.tie_Distributions[j].Text2);
+                    texts.Add(beam.tie_Distributions[j].Text2);
                 }
                 if (!list.Contains(item2))
                 {
-                    fff.Add(beam.tie_Distributions[j].Text3);
+                    texts.Add(beam.tie_Distributions[j].Text3);
                     list.Add(item2);
 
                 }
@@ -452,10 +452,10 @@ public class StruturalBeam : MonoBehaviour
             }
             else
             {
-                fff.Add(beam.tie_Distributions[j].Text2);
+                texts.Add(beam.tie_Distributions[j].Text2);
             }
             list.Add(new Vector2((float)beam.p_L[j + 1], 0));
-            LineasMedidaBeam(list, fff);
+            LineasMedidaBeam(list, texts);
             GameObject boxColider = Instantiate(Resources.Load<GameObject>("Box Collider"), (list[0] + list.Last() + new Vector3(0,-(float)beam.V.Max(),1)) / 2, Quaternion.identity, canvas);
             boxColider.GetComponent<SelectIndexBeam>().index = j;
             boxColider.tag = "Beam Trigger Center tie";
@@ -502,7 +502,7 @@ public class StruturalBeam : MonoBehaviour
             Vector3 posscalcr = new Vector3(((float)beam.p_R[j] + (float)beam.p_L[j + 1]) / 2 + pos.x, pos.y - (float)beam.V[j] - (float)Detailing.Parameters.offset_column - (float)Detailing.Parameters.offset_beam_name);
 
             TextMesh txt_lb = Instantiate(Resources.Load<GameObject>("TextMesMedida"), posscalcr + new Vector3(0, (float)Detailing.Parameters.dimension_offset), Quaternion.identity, contenedorLines.transform).GetComponent<TextMesh>();
-            if(fff.Contains("\n"))
+            if(texts.Contains("\n"))
             {
                 txt_lb.anchor = TextAnchor.MiddleCenter;
             }

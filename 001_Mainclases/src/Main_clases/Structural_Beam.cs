@@ -772,8 +772,8 @@ namespace Main_clases
             int f4 = 0;
             int f5 = 0;
             int f6 = 0;
-            int f7 = 0;
-            int f8 = 0;
+            int torsion_bar_ind = 0;
+            int face_bars_number = 0;
             int index = Data_Static.Frames.FindIndex(f => f.Unique == uniques[0]);
             int frame_sect = Data_Static.frame_Sections.Rectangulars.FindIndex(sect => sect.Name == Data_Static.Frames[index].Prop);
             f1 = Data_Static.frame_Sections.Rectangulars[frame_sect].Rect_Rebar.Corner_bar_ind[0];
@@ -784,11 +784,11 @@ namespace Main_clases
             f4 = Data_Static.frame_Sections.Rectangulars[frame_sect].Rect_Rebar.Corner_bar_ind[1];
             f6 = Data_Static.frame_Sections.Rectangulars[frame_sect].Rect_Rebar.Edge_bar_ind[1];
             f5 = Data_Static.frame_Sections.Rectangulars[frame_sect].Rect_Rebar.Edgebarnumber[1] - 2;
-            f7 = Data_Static.frame_Sections.Rectangulars[frame_sect].Rect_Rebar.Edge_bar_ind[0];
-            f8 = Data_Static.frame_Sections.Rectangulars[frame_sect].Rect_Rebar.Edgebarnumber[0] - 2;
+            torsion_bar_ind = Data_Static.frame_Sections.Rectangulars[frame_sect].Rect_Rebar.Edge_bar_ind[0];
+            face_bars_number = Data_Static.frame_Sections.Rectangulars[frame_sect].Rect_Rebar.Edgebarnumber[0] - 2;
             double Afc0 = configuration.rebars[f1].Area * 2 + configuration.rebars[f3].Area * f2;
             double Afc1 = configuration.rebars[f4].Area * 2 + configuration.rebars[f6].Area * f5;
-            double Afc2 = configuration.rebars[f7].Area * f8 * 2;
+            double Afc2 = configuration.rebars[torsion_bar_ind].Area * face_bars_number * 2;
             // With the same bar size or no inner bars, one group of f2 + 2 bars is placed.
             // Otherwise corners and inner bars are placed as separate groups.
             if (f1 == f3 || f2 == 0)
@@ -845,8 +845,8 @@ namespace Main_clases
             int p_ind = 0;
             int p_ind1 = 1;
             int k = 0;
-            // With no side bars (f8 == 0), the torsion start waits until demand first appears.
-            double p_ini = f8 > 0 ? p_L[p_ind] : 0;
+            // With no side bars (face_bars_number == 0), the torsion start waits until demand first appears.
+            double p_ini = face_bars_number > 0 ? p_L[p_ind] : 0;
             double Tors_Area_sum = configuration.rebars[Sections[k].Rect_Rebar.Edge_bar_ind[0]].Area;
             double mult_4 = Sections[k].Height / (Sections[k].Height + Sections[k].Width);
 
@@ -985,27 +985,27 @@ namespace Main_clases
                 // the side bar data switches to the new section.
                 if (k < Section_pos2.Count && Section_pos2[k] < p_L[p_ind1])
                 {
-                    if (f8 == 0)
+                    if (face_bars_number == 0)
                     {
                         p_ini = p_L[p_ind];
                     }
                     Create_Torsion_Rebars(new Points(p_ini, 0, true),
                     new Points(p_R[p_ind], 0, true),
-                    f7, f8 * 2, Sections[k].Height);
+                    torsion_bar_ind, face_bars_number * 2, Sections[k].Height);
                     k++;
                     // mult_4 is the share of the torsion steel assigned to the side faces,
                     // height/(height + width).
                     mult_4 = Sections[k].Height / (Sections[k].Height + Sections[k].Width);
-                    f8 = Sections[k].Rect_Rebar.Edgebarnumber[0] - 2;
-                    f7 = Sections[k].Rect_Rebar.Edge_bar_ind[0];
-                    Tors_Area_sum = configuration.rebars[f7].Area;
-                    Afc2 = Tors_Area_sum * f8 * 2;
+                    face_bars_number = Sections[k].Rect_Rebar.Edgebarnumber[0] - 2;
+                    torsion_bar_ind = Sections[k].Rect_Rebar.Edge_bar_ind[0];
+                    Tors_Area_sum = configuration.rebars[torsion_bar_ind].Area;
+                    Afc2 = Tors_Area_sum * face_bars_number * 2;
 
                     p_ini = p_L[p_ind];
                 }
                 if (ARTorsion[i] * mult_4 > Afc2)
                 {
-                    if (f8 == 0)
+                    if (face_bars_number == 0)
                     {
                         p_ini = p_L[p_ind];
                     }
@@ -1018,18 +1018,18 @@ namespace Main_clases
                     {
                         Create_Torsion_Rebars(new Points(p_ini, 0, true),
                     new Points(p_R[p_ind], 0, true),
-                    f7, f8 * 2, Sections[k].Height);
+                    torsion_bar_ind, face_bars_number * 2, Sections[k].Height);
                         p_ini = p_L[p_ind];
                     }
-                    f8 = new_num;
-                    Afc2 = Tors_Area_sum * f8 * 2;
+                    face_bars_number = new_num;
+                    Afc2 = Tors_Area_sum * face_bars_number * 2;
                 }
                 // The last station emits the remaining torsion stretch up to the far face.
                 if (i == AR_Loc.Count - 1)
                 {
                     Create_Torsion_Rebars(new Points(p_ini, 0, true),
                     new Points(p_R[p_ind1], 0, true),
-                    f7, f8 * 2, Sections[k].Height);
+                    torsion_bar_ind, face_bars_number * 2, Sections[k].Height);
                 }
 
             }
