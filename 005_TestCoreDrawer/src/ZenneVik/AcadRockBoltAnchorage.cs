@@ -243,8 +243,8 @@ namespace TestCoreDrawer.ZenneVik
                 lineA.Layer = Layer;
 
                 // The first bolt is copied NoBolts times about the arc centre over InnerAngle,
-                // with the sign setting the direction. Each arc replaces AnchorageElements, so
-                // after the loop it holds the bolts of the last arc processed.
+                // with the sign setting the direction. Each line or arc replaces AnchorageElements,
+                // so after the loop it holds the bolts of the last element processed.
                 AnchorageElements = ((object[])lineA.ArrayPolar(anchorInfo.BoltInfo.NoBolts, alignmenScalar * anchorInfo.InnerAngle, AutoCAD.Interop.DrawingUtilities.PointToAcadPt(arcA.Center))).Select(o => new AcadEntityClass(o)).ToList();
 
                 // The offset is carried to the next element as separation minus leftover, the same
