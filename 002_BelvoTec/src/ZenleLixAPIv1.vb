@@ -654,7 +654,7 @@ Friend Class wBridgeCrossDiaphragm
 
     Private Function GetCrossDiaphragmType(
                 Name As String,
-                DType As Integer
+                ByRef DType As Integer
                 ) As Integer Implements cBridgeCrossDiaphragm.GetCrossDiaphragmType
 
         Return ObjInner.GetCrossDiaphragmType(

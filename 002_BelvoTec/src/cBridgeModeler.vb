@@ -15,7 +15,7 @@ Public Interface cBridgeCrossDiaphragm
     ReadOnly Property Beam As cBCD_Beam
     ReadOnly Property Brace As cBCD_Brace
     Function Delete(Name As String) As Integer
-    Function GetCrossDiaphragmType(Name As String, DType As Integer) As Integer
+    Function GetCrossDiaphragmType(Name As String, ByRef DType As Integer) As Integer
     Function GetNameList(ByRef NumberNames As Integer, ByRef MyName() As String, Optional DType As Integer = 0) As Integer
     ReadOnly Property Solid As cBCD_Solid
 End Interface

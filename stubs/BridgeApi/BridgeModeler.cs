@@ -40,8 +40,12 @@ namespace BridgeApi
         public cBCD_Brace Brace => Child<BCD_Brace>();
         public cBCD_Solid Solid => Child<BCD_Solid>();
 
-        // DType comes in by value, so only the status answers.
-        public int GetCrossDiaphragmType(string Name, int DType) => M.Diaphragms.ContainsKey(Name) ? 0 : 1;
+        public int GetCrossDiaphragmType(string Name, ref int DType)
+        {
+            if (!M.Diaphragms.TryGetValue(Name, out var d)) return 1;
+            DType = d.Type;
+            return 0;
+        }
     }
 
     public class BCD_Beam : HostObject, cBCD_Beam { }

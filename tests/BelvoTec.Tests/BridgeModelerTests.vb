@@ -24,8 +24,10 @@ Public Class BridgeModelerTests
         Assert.Equal({"CD2"}, names)
         cd.GetNameList(n, names)
         Assert.Equal({"CD1", "CD2"}, names)
-        Assert.Equal(0, cd.GetCrossDiaphragmType("CD1", 0))
-        Assert.Equal(1, cd.GetCrossDiaphragmType("CDX", 0))
+        Dim dt As Integer
+        Assert.Equal(0, cd.GetCrossDiaphragmType("CD2", dt))
+        Assert.Equal(2, dt)
+        Assert.Equal(1, cd.GetCrossDiaphragmType("CDX", dt))
         ss.GetNameList(n, names)
         Assert.Equal({"S1", "S2", "S3"}, names)
         Dim t As Integer, ok As Boolean, msg As String = ""
