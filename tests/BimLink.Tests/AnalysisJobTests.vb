@@ -47,9 +47,9 @@ Public Class AnalysisJobTests
     Public Sub J15a_ReaderRecordsInsertedThroughSharedWriter()
         Dim model = Linked()
         Dim r = FilledReader(model)
-        Assert.Equal(-1, CLASS_MILEZA_TO_ETABS.InsertToModel(model, r.dic_model_Frames("C1")))
-        Assert.Equal(-1, CLASS_MILEZA_TO_ETABS.InsertToModel(model, r.dic_model_Floors("F1")))
-        Assert.Equal(-1, CLASS_MILEZA_TO_ETABS.InsertToModel(model, r.dic_model_Walls("W1")))
+        Assert.Equal(0, CLASS_MILEZA_TO_ETABS.InsertToModel(model, r.dic_model_Frames("C1")))
+        Assert.Equal(0, CLASS_MILEZA_TO_ETABS.InsertToModel(model, r.dic_model_Floors("F1")))
+        Assert.Equal(0, CLASS_MILEZA_TO_ETABS.InsertToModel(model, r.dic_model_Walls("W1")))
         AssertInsertedCopies()
     End Sub
 
