@@ -303,7 +303,7 @@ Public Class EC_ETABS_FORM2
 
         'limpio lista
         myinfoFrames = New List(Of sInfo_FrameBase)
-        myinfoFrames = myETABSReader.Get_ListOf_Model_Frames_FROM_DICC(col_set.MyName) 'ES EL NOMBRE DEL MODELO.
+        myinfoFrames = myETABSReader.Get_ListOf_Model_Frames_FROM_DICC(col_set.elementsname) 'SON LOS NOMBRES DE LOS ELEMENTOS.
 
         Dim MyTklist_Beams As New List(Of Beam)
 
