@@ -184,7 +184,6 @@ Public Class FormJobTests
         Click(f, "BT_LINK_TO_ETABS")
         Assert.Equal(Color.LightGreen, Find(Of Button)(f, "BT_LINK_TO_ETABS").BackColor)
         Dim bar = Find(Of HScrollBar)(f, "HScrollBar1")
-        bar.Value = 45
         GetType(ScrollBar).GetMethod("OnScroll", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(bar, {New ScrollEventArgs(ScrollEventType.ThumbPosition, 45)})
         Dim model = Analysis()
         Assert.Equal({45.0, 45.0, 45.0}, model("Frames").Select(Function(x) CDbl(x("Angle"))))

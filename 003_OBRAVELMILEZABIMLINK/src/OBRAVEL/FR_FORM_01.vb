@@ -20,7 +20,7 @@ Public Class FR_FORM_01
             MILEZA.BIMLINK.LINKS.CLASS_MILEZA_LINKS_X.tryToLinkTo_ZENLELIX_ETABS(AttachToInstance, myEtabsOAPI, myEtabsModel)
             Me.BT_LINK_TO_ETABS.BackColor = Color.LightGreen
         Catch ex As Exception
-
+            MessageBox.Show("Could not link to the analysis program: " & ex.Message)
         End Try
 
     End Sub
@@ -43,13 +43,16 @@ Public Class FR_FORM_01
         Try
             ' User scrolling stops at 355 (Maximum 359 - LargeChange 5 + 1), so angles run 0 to
             ' 355.
-            ang = Me.HScrollBar1.Value
+            ang = e.NewValue
             ' With SelectedObjects the angle goes to every frame selected in the model, so no
             ' frame name is given.
             nret = myEtabsModel.FrameObj.SetLocalAxes("", ang, eItemType.SelectedObjects)
+            If nret <> 0 Then
+                MessageBox.Show("Setting the local axes of the selected frames failed.")
+            End If
             myEtabsModel.View.RefreshView(0, True)
         Catch ex As Exception
-
+            MessageBox.Show("Could not rotate the selected frames: " & ex.Message)
         End Try
 
         ' This refresh runs even when the calls above throw; the check skips it before a link
