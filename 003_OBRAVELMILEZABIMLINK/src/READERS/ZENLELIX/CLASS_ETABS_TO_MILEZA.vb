@@ -247,33 +247,36 @@ Public NotInheritable Class CLASS_ETABS_TO_MILEZA
     Public Shared Function Get_Info_Materials_Concr(ByVal csimodel As ETABSv17.cSapModel) As sDB_Materials
         Dim _info As New sDB_Materials
         Dim ret As Integer = -1
-        ' Any exception is swallowed, so the returned sDB_Materials may hold a name list that was
-        ' never filled.
+        ' Any exception is passed on to the caller, so an unfilled name list is never returned
+        ' as if it were valid.
         Try
             ret = csimodel.PropMaterial.GetNameList(_info.numberofnames, _info.elementsname, ETABSv17.eMatType.Concrete)
 
         Catch EX As Exception
+            Throw
         End Try
         Return _info
     End Function
     Public Shared Function Get_Info_Materials_Steel(ByVal csimodel As ETABSv17.cSapModel) As sDB_Materials
         Dim _info As New sDB_Materials
         Dim ret As Integer = -1
-        ' Any exception is swallowed, so the name list may come back unfilled.
+        ' Any exception is passed on to the caller.
         Try
             ret = csimodel.PropMaterial.GetNameList(_info.numberofnames, _info.elementsname, ETABSv17.eMatType.Steel)
 
         Catch EX As Exception
+            Throw
         End Try
         Return _info
     End Function
     Public Shared Function Get_Info_Materials_Rebar(ByVal csimodel As ETABSv17.cSapModel) As sDB_Materials
         Dim _info As New sDB_Materials
         Dim ret As Integer = -1
-        ' Any exception is swallowed, so the name list may come back unfilled.
+        ' Any exception is passed on to the caller.
         Try
             ret = csimodel.PropMaterial.GetNameList(_info.numberofnames, _info.elementsname, ETABSv17.eMatType.Rebar)
         Catch EX As Exception
+            Throw
         End Try
         Return _info
     End Function
@@ -290,11 +293,12 @@ Public NotInheritable Class cETABSV17_TO_MILEZA_MATERIALS
             ret = csimodel.PropMaterial.GetNameList(_Materials_Concr.numberofnames, _Materials_Concr.elementsname, ETABSv17.eMatType.Concrete)
 
         Catch EX As Exception
+            Throw
         End Try
         Return _Materials_Concr
     End Function
     ''' <summary>
-    ''' Same call as Get_Info_Materials_Steel, and exceptions are swallowed the same way.
+    ''' Same call as Get_Info_Materials_Steel, and exceptions are passed on the same way.
     ''' </summary>
     Public Shared Function GET_LISTOF_MATERIALS_STEEL(ByVal csimodel As ETABSv17.cSapModel) As sDB_Materials
         Dim _Materials_Steel As New sDB_Materials
@@ -303,11 +307,12 @@ Public NotInheritable Class cETABSV17_TO_MILEZA_MATERIALS
             ret = csimodel.PropMaterial.GetNameList(_Materials_Steel.numberofnames, _Materials_Steel.elementsname, ETABSv17.eMatType.Steel)
 
         Catch EX As Exception
+            Throw
         End Try
         Return _Materials_Steel
     End Function
     ''' <summary>
-    ''' Same call as Get_Info_Materials_Rebar, and exceptions are swallowed the same way.
+    ''' Same call as Get_Info_Materials_Rebar, and exceptions are passed on the same way.
     ''' </summary>
     Public Shared Function GET_LISTOF_MATERIALS_REBAR(ByVal csimodel As ETABSv17.cSapModel) As sDB_Materials
         Dim _Materials_Rebar As New sDB_Materials
@@ -315,6 +320,7 @@ Public NotInheritable Class cETABSV17_TO_MILEZA_MATERIALS
         Try
             ret = csimodel.PropMaterial.GetNameList(_Materials_Rebar.numberofnames, _Materials_Rebar.elementsname, ETABSv17.eMatType.Rebar)
         Catch EX As Exception
+            Throw
         End Try
         Return _Materials_Rebar
     End Function
