@@ -92,7 +92,7 @@ Public Class BimReadJobTests
         Dim reader As New TableTeklaReader(New SortedDictionary(Of String, sInfo_Section_Frame) From {{"400*400", c40}})
 
         Dim all = reader.Get_ListOf_sInfo_Materials_From_LofMaterialITem(items)
-        Assert.Equal({"Concrete", "Steel", "Rebar", "NoDesign", "Rebar"}, all.Select(Function(m) m.mattype.ToString))
+        Assert.Equal({"Concrete", "Steel", "Rebar", "NoDesign", "Aluminum"}, all.Select(Function(m) m.mattype.ToString))
         Assert.Equal({1000.0, 1001.0, 1002.0, 1003.0, 1004.0}, all.Select(Function(m) m.Density))
         Assert.Equal({"M0"}, reader.Get_ListOf_sInfo_Materials_From_LofMaterialITem_Concr(items).Select(Function(m) m.Name))
         Assert.Equal({"M1"}, reader.Get_ListOf_sInfo_Materials_From_LofMaterialITem_Steel(items).Select(Function(m) m.Name))

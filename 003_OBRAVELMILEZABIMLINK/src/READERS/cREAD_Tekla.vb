@@ -23,7 +23,7 @@ Public MustInherit Class cRead_Tekla
         dic_MaterialsEQ.Add(MaterialItem.MaterialItemTypeEnum.STEEL, ETABSv17.eMatType.Steel)
         dic_MaterialsEQ.Add(MaterialItem.MaterialItemTypeEnum.REBAR, ETABSv17.eMatType.Rebar)
         dic_MaterialsEQ.Add(MaterialItem.MaterialItemTypeEnum.STEELCOLDFORMED, ETABSv17.eMatType.NoDesign)
-        dic_MaterialsEQ.Add(MaterialItem.MaterialItemTypeEnum.Aluminum, ETABSv17.eMatType.Rebar)
+        dic_MaterialsEQ.Add(MaterialItem.MaterialItemTypeEnum.Aluminum, ETABSv17.eMatType.Aluminum)
     End Sub
     ''' <summary>
     ''' Converts every item whatever its type, so a type absent from dic_MaterialsEQ stops the whole
