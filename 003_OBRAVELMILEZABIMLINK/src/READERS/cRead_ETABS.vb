@@ -103,11 +103,11 @@ Namespace READERS
         Protected Function Get_SDB_MaterialsConcrete() As sDB_Materials
             Dim WSDB_MATERIALS = New sDB_Materials
             Try
-                ' Any exception is swallowed and the structure is returned as first created.
-                ' Callers get no signal that the read failed.
+                ' Any exception is passed on to the caller.
                 Me.callresult = Me.csimodel.PropMaterial.GetNameList(WSDB_MATERIALS.numberofnames, WSDB_MATERIALS.elementsname, ETABSv17.eMatType.Concrete)
 
             Catch ex As Exception
+                Throw
             End Try
             Return WSDB_MATERIALS
         End Function
@@ -117,6 +117,7 @@ Namespace READERS
                 Me.callresult = Me.csimodel.PropMaterial.GetNameList(WSDB_MATERIALS.numberofnames, WSDB_MATERIALS.elementsname, ETABSv17.eMatType.Steel)
 
             Catch ex As Exception
+                Throw
             End Try
             Return WSDB_MATERIALS
         End Function
@@ -607,11 +608,11 @@ Namespace READERS
         Public Function Get_InfoPoint_FromName(pointname As String) As sInfo_Point
             Dim infopoint = New sInfo_Point
             infopoint.name = pointname
-            ' Exceptions are swallowed. On failure the point still carries its name, and its
-            ' coordinates stay as sInfo_Point initializes them.
+            ' Exceptions from the coordinate call are passed on to the caller.
             Try
                 Me.callresult = Me.csimodel.PointObj.GetCoordCartesian(infopoint.name, infopoint.X, infopoint.Y, infopoint.Z)
             Catch ex As Exception
+                Throw
             End Try
             Return infopoint
         End Function
@@ -827,6 +828,7 @@ Namespace READERS
                 numberNames = Me.csimodel.PropMaterial.GetNameList(SDB_MATERIALS.numberofnames, SDB_MATERIALS.elementsname, Me.eMatTypeProp)
 
             Catch ex As Exception
+                Throw
             End Try
             Return SDB_MATERIALS
         End Function
