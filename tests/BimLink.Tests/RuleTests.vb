@@ -65,7 +65,7 @@ Public Class RuleTests
     <Fact>
     Public Sub SelectionFiltersKeepOnlyTheAskedOrientation()
         EditAnalysis(Sub(m) m("Selection") = JArray.FromObject({New With {.Type = 2, .Name = "D1"}, New With {.Type = 5, .Name = "F1"},
-                                                                  New With {.Type = 5, .Name = "W1"}, New With {.Type = 1, .Name = "1"}}))
+                                                                  New With {.Type = 5, .Name = "W1"}, New With {.Type = 1, .Name = "1"}, New With {.Type = 1, .Name = "D1"}}))
         Dim r As New cRead_ETABSV17(Linked())
         Assert.Equal({"D1"}, r.Get_SDB_Model_Braces_From_Selector().elementsname)
         Assert.Empty(r.Get_SDB_Model_Colmns_From_Selector().elementsname)

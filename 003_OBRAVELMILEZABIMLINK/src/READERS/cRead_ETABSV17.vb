@@ -156,8 +156,9 @@ Namespace READERS
 
             For i = 0 To Structures.numberofnames - 1
                 Structures.frameTypeCollection = eFrameDesignOrientation.Other
+                If Structures.elementstype(i) <> eZENLELIXObjectsType.Frame Then Continue For
                 callresult = csimodel.FrameObj.GetDesignOrientation(Structures.elementsname(i), Structures.frameTypeCollection)
-                If Structures.frameTypeCollection = eFrameDesignOrientationProp Then
+                If callresult = 0 AndAlso Structures.frameTypeCollection = eFrameDesignOrientationProp Then
                     L_Column_NAMES.Add(Structures.elementsname(i))
                     L_Column_types.Add(Structures.frameTypeCollection)
                 End If
@@ -184,8 +185,9 @@ Namespace READERS
             callresult = csimodel.SelectObj.GetSelected(Structures.numberofnames, Structures.elementstype, Structures.elementsname)
             For i = 0 To Structures.numberofnames - 1
                 Structures.frameTypeCollection = eFrameDesignOrientation.Other
+                If Structures.elementstype(i) <> eZENLELIXObjectsType.Frame Then Continue For
                 callresult = csimodel.FrameObj.GetDesignOrientation(Structures.elementsname(i), Structures.frameTypeCollection)
-                If Structures.frameTypeCollection = eFrameDesignOrientationProp Then
+                If callresult = 0 AndAlso Structures.frameTypeCollection = eFrameDesignOrientationProp Then
                     L_Beam_NAMES.Add(Structures.elementsname(i))
                     L_Beam_types.Add(Structures.frameTypeCollection)
                 End If
@@ -207,8 +209,9 @@ Namespace READERS
             callresult = csimodel.SelectObj.GetSelected(Structures.numberofnames, Structures.elementstype, Structures.elementsname)
             For i = 0 To Structures.numberofnames - 1
                 Structures.frameTypeCollection = eFrameDesignOrientation.Other
+                If Structures.elementstype(i) <> eZENLELIXObjectsType.Frame Then Continue For
                 callresult = csimodel.FrameObj.GetDesignOrientation(Structures.elementsname(i), Structures.frameTypeCollection)
-                If Structures.frameTypeCollection = eFrameDesignOrientationProp Then
+                If callresult = 0 AndAlso Structures.frameTypeCollection = eFrameDesignOrientationProp Then
                     L_Brace_NAMES.Add(Structures.elementsname(i))
                     L_Brace_types.Add(Structures.frameTypeCollection)
                 End If
@@ -233,8 +236,9 @@ Namespace READERS
 
             For i = 0 To Structures.numberofnames - 1
                 Structures.areaTypeCollection = eAreaDesignOrientation.Other
+                If Structures.elementstype(i) <> eZENLELIXObjectsType.Area Then Continue For
                 callresult = csimodel.AreaObj.GetDesignOrientation(Structures.elementsname(i), Structures.areaTypeCollection)
-                If Structures.areaTypeCollection = eAreaDesignOrientationProp Then
+                If callresult = 0 AndAlso Structures.areaTypeCollection = eAreaDesignOrientationProp Then
                     L_Floors_NAMES.Add(Structures.elementsname(i))
                     L_Floors_types.Add(Structures.areaTypeCollection)
                 End If
@@ -258,8 +262,9 @@ Namespace READERS
 
             For i = 0 To Structures.numberofnames - 1
                 Structures.areaTypeCollection = eAreaDesignOrientation.Other
+                If Structures.elementstype(i) <> eZENLELIXObjectsType.Area Then Continue For
                 callresult = csimodel.AreaObj.GetDesignOrientation(Structures.elementsname(i), Structures.areaTypeCollection)
-                If Structures.areaTypeCollection = eAreaDesignOrientationProp Then
+                If callresult = 0 AndAlso Structures.areaTypeCollection = eAreaDesignOrientationProp Then
                     L_Column_NAMES.Add(Structures.elementsname(i))
                     L_Column_types.Add(Structures.areaTypeCollection)
                 End If
