@@ -216,7 +216,7 @@ Public Class BimWriteJobTests
                          faces.Select(Function(f) String.Join("|", {f(box).P1, f(box).P2, f(box).P3}.Select(Function(p) $"{p.X} {p.Y} {p.Z}"))))
         Next
         Dim start = pts.get_5_StartPoints_for_beam_stirrup(box)
-        Assert.Equal({"0 300 0", "0 300 500", "0 0 500", "0 0 0", "0 0 0", "0 0 0", "6000 0 0"},
+        Assert.Equal({"0 300 0", "0 300 500", "0 0 500", "0 0 0", "0 300 0", "0 0 0", "6000 0 0"},
                      {start.P1, start.P2, start.P3, start.P4, start.P5, start.StartPoint, start.EndPoint}.Select(Function(p) $"{p.X} {p.Y} {p.Z}"))
         Assert.Equal(5, start.PoligonStirrupPoints.Points.Count)
     End Sub

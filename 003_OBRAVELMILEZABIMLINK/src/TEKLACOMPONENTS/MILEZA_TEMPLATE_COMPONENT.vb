@@ -122,19 +122,19 @@ Namespace TEKLACOMPONENTS
             Dim _startPoint As New sTeklaPoints
 
             ' Every point sits at the solid's minimum X, tracing the box's Y/Z outline at the
-            ' start face. P5 repeats P4.
+            ' start face. P5 returns to P1 and closes the outline.
             _startPoint.P1 = New T3D.Point(solidbeam.MinimumPoint.X, solidbeam.MaximumPoint.Y, solidbeam.MinimumPoint.Z)
             _startPoint.P2 = New T3D.Point(solidbeam.MinimumPoint.X, solidbeam.MaximumPoint.Y, solidbeam.MaximumPoint.Z)
             _startPoint.P3 = New T3D.Point(solidbeam.MinimumPoint.X, solidbeam.MinimumPoint.Y, solidbeam.MaximumPoint.Z)
             _startPoint.P4 = New T3D.Point(solidbeam.MinimumPoint.X, solidbeam.MinimumPoint.Y, solidbeam.MinimumPoint.Z)
-            _startPoint.P5 = New T3D.Point(solidbeam.MinimumPoint.X, solidbeam.MinimumPoint.Y, solidbeam.MinimumPoint.Z)
+            _startPoint.P5 = New T3D.Point(solidbeam.MinimumPoint.X, solidbeam.MaximumPoint.Y, solidbeam.MinimumPoint.Z)
 
             Dim _poligon As New TSM.Polygon
             _poligon.Points.Add(New T3D.Point(solidbeam.MinimumPoint.X, solidbeam.MaximumPoint.Y, solidbeam.MinimumPoint.Z))
             _poligon.Points.Add(New T3D.Point(solidbeam.MinimumPoint.X, solidbeam.MaximumPoint.Y, solidbeam.MaximumPoint.Z))
             _poligon.Points.Add(New T3D.Point(solidbeam.MinimumPoint.X, solidbeam.MinimumPoint.Y, solidbeam.MaximumPoint.Z))
             _poligon.Points.Add(New T3D.Point(solidbeam.MinimumPoint.X, solidbeam.MinimumPoint.Y, solidbeam.MinimumPoint.Z))
-            _poligon.Points.Add(New T3D.Point(solidbeam.MinimumPoint.X, solidbeam.MinimumPoint.Y, solidbeam.MinimumPoint.Z))
+            _poligon.Points.Add(New T3D.Point(solidbeam.MinimumPoint.X, solidbeam.MaximumPoint.Y, solidbeam.MinimumPoint.Z))
             _startPoint.PoligonStirrupPoints = _poligon
 
             ' begin point and end point
