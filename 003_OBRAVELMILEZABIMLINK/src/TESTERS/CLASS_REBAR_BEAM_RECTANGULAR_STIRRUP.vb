@@ -31,16 +31,17 @@ Namespace TESTERS
             Dim _oSelectedObjects As Tekla.Structures.Model.ModelObjectEnumerator = _oTeklaSelector.GetSelectedObjects
 
             Dim _bOnlyOne_Part As Boolean = Object.Equals(1, _oSelectedObjects.GetSize)
-            Dim _bPart_IsBeam As Boolean = Object.Equals(CLASS_REBAR_BEAM_RECTANGULAR_STIRRUP.FULLNAME_CLASS, _oSelectedObjects.Current.GetType.FullName)
-            Dim _bBeam_BeamType As Boolean = Object.Equals(CLASS_REBAR_BEAM_RECTANGULAR_STIRRUP.BEAM_TYPE_ENUM, CType(_oSelectedObjects.Current, Tekla.Structures.Model.Beam).Type)
-            Dim _bPart_CastUnitType As Boolean = Object.Equals(CLASS_REBAR_BEAM_RECTANGULAR_STIRRUP.CASTUNIT_TYPE, CType(_oSelectedObjects.Current, Tekla.Structures.Model.Part).CastUnitType)
 
 
             'BUCLE PARA LA SELECCION DEL CONJUNTO DE PIEZAS
             While _oSelectedObjects.MoveNext
 
                 'SELECCION EN EL BUCLE DE LA PIEZA DE ESTUDIO
-                Dim _oPartTekla As Tekla.Structures.Model.Beam = _oSelectedObjects.Current
+                Dim _oPartTekla As Tekla.Structures.Model.Beam = TryCast(_oSelectedObjects.Current, Tekla.Structures.Model.Beam)
+                If _oPartTekla Is Nothing Then Continue While
+                Dim _bPart_IsBeam As Boolean = Object.Equals(CLASS_REBAR_BEAM_RECTANGULAR_STIRRUP.FULLNAME_CLASS, _oSelectedObjects.Current.GetType.FullName)
+                Dim _bBeam_BeamType As Boolean = Object.Equals(CLASS_REBAR_BEAM_RECTANGULAR_STIRRUP.BEAM_TYPE_ENUM, CType(_oSelectedObjects.Current, Tekla.Structures.Model.Beam).Type)
+                Dim _bPart_CastUnitType As Boolean = Object.Equals(CLASS_REBAR_BEAM_RECTANGULAR_STIRRUP.CASTUNIT_TYPE, CType(_oSelectedObjects.Current, Tekla.Structures.Model.Part).CastUnitType)
 
                 'Intento del APPLY
                 'IMPLEMENTO LOS ELEMENTOS RELATIVOS AL REBAR DEL ELEMENTO SELCCIONADO
@@ -79,7 +80,7 @@ Namespace TESTERS
 
                 ' Insert runs while the part's plane is still current. The original plane is
                 ' restored only afterwards, so later code works in the plane it had before.
-                _componentBeam.Insert()
+                Dim _bInserted As Boolean = _componentBeam.Insert()
 
                 '--Establezco el plano de trabajo de salida
                 myTeklaModel.GetWorkPlaneHandler.SetCurrentTransformationPlane(trPlanOrigen)
@@ -89,7 +90,7 @@ Namespace TESTERS
 
 
                 'codeError = 0 { QUE TODO HA FUNCIONADO PERFECTAMENTE}
-                mCodeError = 0
+                If _bInserted Then mCodeError = 0
                 myTeklaModel.CommitChanges()
 
 
