@@ -19,13 +19,14 @@ Namespace TESTERS
             Dim modelObjectEnumerator As Tekla.Structures.Model.ModelObjectEnumerator
             Dim selector As New Tekla.Structures.Model.UI.ModelObjectSelector()
             modelObjectEnumerator = selector.GetSelectedObjects()
-            Dim x1 = Object.Equals(1, modelObjectEnumerator.GetSize())
-            Dim x2 = (Object.Equals(FULLNAME_CLASS, modelObjectEnumerator.Current.GetType().FullName))
-            Dim x3 = (Object.Equals(BEAM_TYPE_ENUM, (CType(modelObjectEnumerator.Current, Tekla.Structures.Model.ContourPlate).Type)))
-            Dim x4 = (Object.Equals(CASTUNIT_TYPE, (CType(modelObjectEnumerator.Current, Tekla.Structures.Model.Part).CastUnitType)))
+            Dim x1 = Object.Equals(MAXELEMENTS, modelObjectEnumerator.GetSize())
             While modelObjectEnumerator.MoveNext()
-                ' Every selected object is cast to ContourPlate, so selecting any other object
-                ' type throws here.
+                Dim x2 = (Object.Equals(FULLNAME_CLASS, modelObjectEnumerator.Current.GetType().FullName))
+                Dim x3 = x2 AndAlso (Object.Equals(BEAM_TYPE_ENUM, (CType(modelObjectEnumerator.Current, Tekla.Structures.Model.ContourPlate).Type)))
+                Dim x4 = x3 AndAlso (Object.Equals(CASTUNIT_TYPE, (CType(modelObjectEnumerator.Current, Tekla.Structures.Model.Part).CastUnitType)))
+                If Not x4 Then Continue While
+                ' Only cast-in-place slab contour plates reach this cast; other objects are
+                ' skipped above.
                 Dim losa As Tekla.Structures.Model.ContourPlate = CType(modelObjectEnumerator.Current, Tekla.Structures.Model.ContourPlate)
                 Dim component As New Tekla.Structures.Model.Component
                 component.Number = COMPONENT_NUMBER
