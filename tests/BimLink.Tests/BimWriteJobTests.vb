@@ -33,6 +33,7 @@ Public Class BimWriteJobTests
         Assert.Equal(5, polygon.Count)
         AssertPoint(polygon(0), 0, 150, 3300)
         AssertPoint(polygon(2), 0, -150, 2700)
+        AssertPoint(polygon(4), 0, 150, 3300)
         Dim ends = Positions(c)
         AssertPoint(ends(0), 0, 0, 3000)
         AssertPoint(ends(1), 6000, 0, 3000)
@@ -174,7 +175,7 @@ Public Class BimWriteJobTests
         Assert.Equal({"30000018", "standard", "150", "0", "12", "B500"}, {CStr(s("Number")), CStr(s("File")), Attr(s, "MainSpacing"), Attr(s, "BottomPrimaryBarType"), Attr(s, "MeshSize"), Attr(s, "MeshGrade")})
 
         UseBim("two-slabs")
-        Assert.Equal(-1, R.TEKLA_REINFORCEMENT_n_SLAB(New Model()))
+        Assert.Equal(0, R.TEKLA_REINFORCEMENT_n_SLAB(New Model()))
         Dim byProfile As New Dictionary(Of String, STeklaComponent18) From {
             {"200", New STeklaComponent18 With {.barSI = "10", .barSS = 200}}, {"250", New STeklaComponent18 With {.barSI = "12", .barSS = 175}}}
         Assert.Equal(0, R.TEKLA_REINFORCEMENT_n_SLAB2(New Model(), byProfile))

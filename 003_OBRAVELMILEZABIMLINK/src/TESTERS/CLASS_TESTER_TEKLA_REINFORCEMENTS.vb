@@ -186,14 +186,14 @@ Public NotInheritable Class CLASS_TESTER_TEKLA_REINFORCEMENTS
 
                     ' The outline is the beam section at its start plane, X = MinimumPoint.X,
                     ' going from (max Y, min Z) up to (max Y, max Z), across to (min Y, max Z) and
-                    ' down to (min Y, min Z). With the sizes above, that is (0,150,-250),
-                    ' (0,150,250), (0,-150,250) and (0,-150,-250).
+                    ' down to (min Y, min Z), then back to (max Y, min Z). With the sizes above,
+                    ' that is (0,150,-250), (0,150,250), (0,-150,250), (0,-150,-250) and (0,150,-250).
                     Dim stirrupPoints As New Polygon
                     stirrupPoints.Points.Add(New Point(bSolid.MinimumPoint.X, bSolid.MaximumPoint.Y, bSolid.MinimumPoint.Z))
                     stirrupPoints.Points.Add(New Point(bSolid.MinimumPoint.X, bSolid.MaximumPoint.Y, bSolid.MaximumPoint.Z))
                     stirrupPoints.Points.Add(New Point(bSolid.MinimumPoint.X, bSolid.MinimumPoint.Y, bSolid.MaximumPoint.Z))
                     stirrupPoints.Points.Add(New Point(bSolid.MinimumPoint.X, bSolid.MinimumPoint.Y, bSolid.MinimumPoint.Z))
-                    stirrupPoints.Points.Add(New Point(bSolid.MinimumPoint.X, bSolid.MinimumPoint.Y, bSolid.MinimumPoint.Z))
+                    stirrupPoints.Points.Add(New Point(bSolid.MinimumPoint.X, bSolid.MaximumPoint.Y, bSolid.MinimumPoint.Z))
 
                     Dim stirrupInPoints As New Tekla.Structures.Model.ComponentInput
                     stirrupInPoints.AddInputObject(aModelObject)
@@ -308,7 +308,7 @@ Public NotInheritable Class CLASS_TESTER_TEKLA_REINFORCEMENTS
                     stirrupPoints.Points.Add(New Point(bSolid.MinimumPoint.X, bSolid.MaximumPoint.Y, bSolid.MaximumPoint.Z))
                     stirrupPoints.Points.Add(New Point(bSolid.MinimumPoint.X, bSolid.MinimumPoint.Y, bSolid.MaximumPoint.Z))
                     stirrupPoints.Points.Add(New Point(bSolid.MinimumPoint.X, bSolid.MinimumPoint.Y, bSolid.MinimumPoint.Z))
-                    stirrupPoints.Points.Add(New Point(bSolid.MinimumPoint.X, bSolid.MinimumPoint.Y, bSolid.MinimumPoint.Z))
+                    stirrupPoints.Points.Add(New Point(bSolid.MinimumPoint.X, bSolid.MaximumPoint.Y, bSolid.MinimumPoint.Z))
 
                     Dim stirrupInPoints As New Tekla.Structures.Model.ComponentInput
 
@@ -1111,6 +1111,7 @@ Public NotInheritable Class CLASS_TESTER_TEKLA_REINFORCEMENTS
                 cmpRebar.Insert()
 
                 myTeklaModel.CommitChanges()
+                success = 0
 
             End If
 
