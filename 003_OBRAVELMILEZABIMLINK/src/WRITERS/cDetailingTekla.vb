@@ -42,9 +42,8 @@ Namespace WRITERS
                 ItemMaterial.ProfileDensity = materialDensity
                 ItemMaterial.PlateDensity = materialDensity
                 result = ItemMaterial.Insert()
-                ' This overwrites the Insert result, so the method reports the commit and not the
-                ' insert.
-                result = Me.GetModel.CommitChanges()
+                ' The commit result is combined with the Insert result, so both must succeed.
+                result = Me.GetModel.CommitChanges() AndAlso result
             Catch ex As Exception
 
             End Try
@@ -70,7 +69,7 @@ Namespace WRITERS
                 GridVariable.CoordinateY = YCoord
                 GridVariable.CoordinateZ = ZCoord
                 result = GridVariable.Insert()
-                result = Me.GetModel.CommitChanges()
+                result = Me.GetModel.CommitChanges() AndAlso result
             Catch ex As Exception
 
             End Try
@@ -94,7 +93,7 @@ Namespace WRITERS
                 GridVariable.AngularCoordinates = YCoord
                 GridVariable.CoordinateZ = ZCoord
                 result = GridVariable.Insert()
-                result = Me.GetModel.CommitChanges()
+                result = Me.GetModel.CommitChanges() AndAlso result
             Catch ex As Exception
 
             End Try
@@ -139,7 +138,7 @@ Namespace WRITERS
                     ' Finish and CastUnitType are set after Insert, so they only reach the part
                     ' through this Modify.
                     result = BeamVariable.Modify()
-                    result = Me.GetModel.CommitChanges()
+                    result = Me.GetModel.CommitChanges() AndAlso result
                 Catch ex As Exception
 
                 End Try
@@ -188,7 +187,7 @@ Namespace WRITERS
                     ' Finish and CastUnitType are set after Insert, so they only reach the part
                     ' through this Modify.
                     result = BeamVariable.Modify()
-                    result = Me.GetModel.CommitChanges()
+                    result = Me.GetModel.CommitChanges() AndAlso result
                 Catch ex As Exception
 
                 End Try
