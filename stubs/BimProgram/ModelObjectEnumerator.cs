@@ -19,8 +19,8 @@ namespace Tekla.Structures.Model
             return index < objects.Count;
         }
 
-        /// <summary>The first object before the first MoveNext; Nothing for an empty selection and after the last object.</summary>
-        public ModelObject Current => objects.ElementAtOrDefault(System.Math.Max(index, 0));
+        /// <summary>Nothing before the first MoveNext and after the last object.</summary>
+        public ModelObject Current => index >= 0 ? objects.ElementAtOrDefault(index) : null;
     }
 }
 
