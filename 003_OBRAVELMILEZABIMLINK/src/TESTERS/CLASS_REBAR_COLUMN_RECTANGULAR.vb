@@ -23,10 +23,10 @@ Namespace TESTERS
         Public Shared Function APPLY_REBAR_(ByVal myTeklaModel As Model) As Integer
             Dim mReturnIndex As Integer = -1
             Dim oTeklaModelObjectEnumerator As ModelObjectEnumerator = (New UI.ModelObjectSelector()).GetSelectedObjects()
-            Dim oControl1 As Boolean = ((1).Equals(oTeklaModelObjectEnumerator.GetSize()))
-            Dim oControl2 As Boolean = (oTeklaModelObjectEnumerator.Current IsNot Nothing AndAlso FULLNAME_CLASS = oTeklaModelObjectEnumerator.Current.GetType().FullName)
-            Dim oControl3 As Boolean = (oTeklaModelObjectEnumerator.Current IsNot Nothing AndAlso BEAM_TYPE_ENUM.Equals(CType(oTeklaModelObjectEnumerator.Current, Beam).Type))
-            Dim oControl4 As Boolean = (oTeklaModelObjectEnumerator.Current IsNot Nothing AndAlso CASTUNIT_TYPE.Equals(CType(oTeklaModelObjectEnumerator.Current, Beam).CastUnitType))
+            Dim oOnlyOnePart As Boolean = ((1).Equals(oTeklaModelObjectEnumerator.GetSize()))
+            Dim oIsBeam As Boolean = (oTeklaModelObjectEnumerator.Current IsNot Nothing AndAlso FULLNAME_CLASS = oTeklaModelObjectEnumerator.Current.GetType().FullName)
+            Dim oIsColumn As Boolean = (oTeklaModelObjectEnumerator.Current IsNot Nothing AndAlso BEAM_TYPE_ENUM.Equals(CType(oTeklaModelObjectEnumerator.Current, Beam).Type))
+            Dim oIsCastInPlace As Boolean = (oTeklaModelObjectEnumerator.Current IsNot Nothing AndAlso CASTUNIT_TYPE.Equals(CType(oTeklaModelObjectEnumerator.Current, Beam).CastUnitType))
             Do While (oTeklaModelObjectEnumerator.MoveNext())
                 ' Every selected object must be a Beam. Any other selected type makes CType throw
                 ' InvalidCastException, which ends the loop. Components already committed for

@@ -19,12 +19,12 @@ Namespace TESTERS
             Dim modelObjectEnumerator As Tekla.Structures.Model.ModelObjectEnumerator
             Dim selector As New Tekla.Structures.Model.UI.ModelObjectSelector()
             modelObjectEnumerator = selector.GetSelectedObjects()
-            Dim x1 = Object.Equals(MAXELEMENTS, modelObjectEnumerator.GetSize())
+            Dim onlyOnePart = Object.Equals(MAXELEMENTS, modelObjectEnumerator.GetSize())
             While modelObjectEnumerator.MoveNext()
-                Dim x2 = (Object.Equals(FULLNAME_CLASS, modelObjectEnumerator.Current.GetType().FullName))
-                Dim x3 = x2 AndAlso (Object.Equals(BEAM_TYPE_ENUM, (CType(modelObjectEnumerator.Current, Tekla.Structures.Model.ContourPlate).Type)))
-                Dim x4 = x3 AndAlso (Object.Equals(CASTUNIT_TYPE, (CType(modelObjectEnumerator.Current, Tekla.Structures.Model.Part).CastUnitType)))
-                If Not x4 Then Continue While
+                Dim isContourPlate = (Object.Equals(FULLNAME_CLASS, modelObjectEnumerator.Current.GetType().FullName))
+                Dim isSlab = isContourPlate AndAlso (Object.Equals(BEAM_TYPE_ENUM, (CType(modelObjectEnumerator.Current, Tekla.Structures.Model.ContourPlate).Type)))
+                Dim isCastInPlace = isSlab AndAlso (Object.Equals(CASTUNIT_TYPE, (CType(modelObjectEnumerator.Current, Tekla.Structures.Model.Part).CastUnitType)))
+                If Not isCastInPlace Then Continue While
                 ' Only cast-in-place slab contour plates reach this cast; other objects are
                 ' skipped above.
                 Dim losa As Tekla.Structures.Model.ContourPlate = CType(modelObjectEnumerator.Current, Tekla.Structures.Model.ContourPlate)

@@ -22,10 +22,10 @@ Namespace TESTERS
         Public Shared Function APPLY_REBAR_(ByVal myTeklaModel As Model) As Integer
             Dim mReturnIndex As Integer = -1
             Dim oTeklaModelObjectEnumerator As ModelObjectEnumerator = (New UI.ModelObjectSelector()).GetSelectedObjects()
-            Dim oControl1 As Boolean = ((1).Equals(oTeklaModelObjectEnumerator.GetSize()))
-            Dim oControl2 As Boolean = (oTeklaModelObjectEnumerator.Current IsNot Nothing AndAlso FULLNAME_CLASS = oTeklaModelObjectEnumerator.Current.GetType().FullName)
-            Dim oControl3 As Boolean = (oControl2 AndAlso BEAM_TYPE_ENUM.Equals(CType(oTeklaModelObjectEnumerator.Current, ContourPlate).Type))
-            Dim oControl4 As Boolean = (oControl2 AndAlso CASTUNIT_TYPE.Equals(CType(oTeklaModelObjectEnumerator.Current, ContourPlate).CastUnitType))
+            Dim oOnlyOnePart As Boolean = ((1).Equals(oTeklaModelObjectEnumerator.GetSize()))
+            Dim oIsContourPlate As Boolean = (oTeklaModelObjectEnumerator.Current IsNot Nothing AndAlso FULLNAME_CLASS = oTeklaModelObjectEnumerator.Current.GetType().FullName)
+            Dim oIsSlab As Boolean = (oIsContourPlate AndAlso BEAM_TYPE_ENUM.Equals(CType(oTeklaModelObjectEnumerator.Current, ContourPlate).Type))
+            Dim oIsCastInPlace As Boolean = (oIsContourPlate AndAlso CASTUNIT_TYPE.Equals(CType(oTeklaModelObjectEnumerator.Current, ContourPlate).CastUnitType))
             Do While (oTeklaModelObjectEnumerator.MoveNext())
                 Dim oTeklaModelObject As ContourPlate = CType(oTeklaModelObjectEnumerator.Current, ContourPlate)
                 Dim oTeklaModelComponent As Component = New Component()
