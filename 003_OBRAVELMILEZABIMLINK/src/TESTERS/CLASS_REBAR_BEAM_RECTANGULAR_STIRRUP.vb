@@ -30,7 +30,7 @@ Namespace TESTERS
             Dim _oTeklaSelector As New Tekla.Structures.Model.UI.ModelObjectSelector
             Dim _oSelectedObjects As Tekla.Structures.Model.ModelObjectEnumerator = _oTeklaSelector.GetSelectedObjects
 
-            Dim _bOnlyOne_Part As Boolean = Object.Equals(1, _oSelectedObjects.GetSize)
+            Dim _bOnlyOne_Part As Boolean = Object.Equals(MAXELEMENTS, _oSelectedObjects.GetSize)
 
 
             'BUCLE PARA LA SELECCION DEL CONJUNTO DE PIEZAS

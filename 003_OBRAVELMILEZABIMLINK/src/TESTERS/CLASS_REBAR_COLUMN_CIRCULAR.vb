@@ -27,7 +27,7 @@ Namespace TESTERS
             Dim _oTeklaSelector As New Tekla.Structures.Model.UI.ModelObjectSelector
             Dim _oSelectedObjects As Tekla.Structures.Model.ModelObjectEnumerator = _oTeklaSelector.GetSelectedObjects
 
-            Dim _bOnlyOne_Part As Boolean = Object.Equals(1, _oSelectedObjects.GetSize)
+            Dim _bOnlyOne_Part As Boolean = Object.Equals(MAXELEMENTS, _oSelectedObjects.GetSize)
             Dim _bPart_IsBeam As Boolean = False
             Dim _bBeam_BeamType As Boolean = False
             Dim _bPart_CastUnitType As Boolean = False

@@ -23,7 +23,7 @@ Namespace TESTERS
         Public Shared Function APPLY_REBAR_(ByVal myTeklaModel As Model) As Integer
             Dim mReturnIndex As Integer = -1
             Dim oTeklaModelObjectEnumerator As ModelObjectEnumerator = (New UI.ModelObjectSelector()).GetSelectedObjects()
-            Dim oOnlyOnePart As Boolean = ((1).Equals(oTeklaModelObjectEnumerator.GetSize()))
+            Dim oOnlyOnePart As Boolean = (MAXELEMENTS.Equals(oTeklaModelObjectEnumerator.GetSize()))
             Dim oIsBeam As Boolean = (oTeklaModelObjectEnumerator.Current IsNot Nothing AndAlso FULLNAME_CLASS = oTeklaModelObjectEnumerator.Current.GetType().FullName)
             Dim oIsColumn As Boolean = (oTeklaModelObjectEnumerator.Current IsNot Nothing AndAlso BEAM_TYPE_ENUM.Equals(CType(oTeklaModelObjectEnumerator.Current, Beam).Type))
             Dim oIsCastInPlace As Boolean = (oTeklaModelObjectEnumerator.Current IsNot Nothing AndAlso CASTUNIT_TYPE.Equals(CType(oTeklaModelObjectEnumerator.Current, Beam).CastUnitType))

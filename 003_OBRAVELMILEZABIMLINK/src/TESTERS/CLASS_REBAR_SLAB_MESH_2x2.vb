@@ -22,7 +22,7 @@ Namespace TESTERS
         Public Shared Function APPLY_REBAR_(ByVal myTeklaModel As Model) As Integer
             Dim mReturnIndex As Integer = -1
             Dim oTeklaModelObjectEnumerator As ModelObjectEnumerator = (New UI.ModelObjectSelector()).GetSelectedObjects()
-            Dim oOnlyOnePart As Boolean = ((1).Equals(oTeklaModelObjectEnumerator.GetSize()))
+            Dim oOnlyOnePart As Boolean = (MAXELEMENTS.Equals(oTeklaModelObjectEnumerator.GetSize()))
             Dim oIsContourPlate As Boolean = (oTeklaModelObjectEnumerator.Current IsNot Nothing AndAlso FULLNAME_CLASS = oTeklaModelObjectEnumerator.Current.GetType().FullName)
             Dim oIsSlab As Boolean = (oIsContourPlate AndAlso BEAM_TYPE_ENUM.Equals(CType(oTeklaModelObjectEnumerator.Current, ContourPlate).Type))
             Dim oIsCastInPlace As Boolean = (oIsContourPlate AndAlso CASTUNIT_TYPE.Equals(CType(oTeklaModelObjectEnumerator.Current, ContourPlate).CastUnitType))
