@@ -414,7 +414,7 @@ Public Class EC_ETABS_FORM2
         brace_set = myETABSReader.Get_SDB_Model_Braces_From_Selector()
 
         myinfoFrames = New List(Of sInfo_FrameBase)
-        myinfoFrames = myETABSReader.Get_ListOf_Model_Frames_FROM_DICC(brace_set.elementsname) 'ES EL NOMBRE DEL MODELO.
+        myinfoFrames = myETABSReader.Get_ListOf_Model_Frames_FROM_DICC(brace_set.elementsname) 'SON LOS NOMBRES DE LOS ELEMENTOS.
 
         Dim MyTklist_braces As New List(Of Beam)
 
