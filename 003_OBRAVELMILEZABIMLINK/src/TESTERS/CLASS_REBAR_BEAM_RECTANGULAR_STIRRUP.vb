@@ -40,8 +40,8 @@ Namespace TESTERS
                 Dim _oPartTekla As Tekla.Structures.Model.Beam = TryCast(_oSelectedObjects.Current, Tekla.Structures.Model.Beam)
                 If _oPartTekla Is Nothing Then Continue While
                 Dim _bPart_IsBeam As Boolean = Object.Equals(CLASS_REBAR_BEAM_RECTANGULAR_STIRRUP.FULLNAME_CLASS, _oSelectedObjects.Current.GetType.FullName)
-                Dim _bBeam_BeamType As Boolean = Object.Equals(CLASS_REBAR_BEAM_RECTANGULAR_STIRRUP.BEAM_TYPE_ENUM, CType(_oSelectedObjects.Current, Tekla.Structures.Model.Beam).Type)
-                Dim _bPart_CastUnitType As Boolean = Object.Equals(CLASS_REBAR_BEAM_RECTANGULAR_STIRRUP.CASTUNIT_TYPE, CType(_oSelectedObjects.Current, Tekla.Structures.Model.Part).CastUnitType)
+                Dim _bBeam_BeamType As Boolean = Object.Equals(CLASS_REBAR_BEAM_RECTANGULAR_STIRRUP.BEAM_TYPE_ENUM, _oPartTekla.Type)
+                Dim _bPart_CastUnitType As Boolean = Object.Equals(CLASS_REBAR_BEAM_RECTANGULAR_STIRRUP.CASTUNIT_TYPE, _oPartTekla.CastUnitType)
 
                 'Intento del APPLY
                 'IMPLEMENTO LOS ELEMENTOS RELATIVOS AL REBAR DEL ELEMENTO SELCCIONADO
