@@ -28,18 +28,15 @@ Namespace TESTERS
             Dim _oSelectedObjects As Tekla.Structures.Model.ModelObjectEnumerator = _oTeklaSelector.GetSelectedObjects
 
             Dim _bOnlyOne_Part As Boolean = Object.Equals(MAXELEMENTS, _oSelectedObjects.GetSize)
-            Dim _bPart_IsBeam As Boolean = False
-            Dim _bBeam_BeamType As Boolean = False
-            Dim _bPart_CastUnitType As Boolean = False
 
 
             'BUCLE PARA LA SELECCION DEL CONJUNTO DE PIEZAS
             While _oSelectedObjects.MoveNext
 
-                _bPart_IsBeam = Object.Equals(CLASS_REBAR_COLUMN_CIRCULAR.FULLNAME_CLASS, _oSelectedObjects.Current.GetType.FullName)
-                _bBeam_BeamType = _bPart_IsBeam AndAlso Object.Equals(CLASS_REBAR_COLUMN_CIRCULAR.BEAM_TYPE_ENUM, CType(_oSelectedObjects.Current, Tekla.Structures.Model.Beam).Type)
-                _bPart_CastUnitType = _bPart_IsBeam AndAlso Object.Equals(CLASS_REBAR_COLUMN_CIRCULAR.CASTUNIT_TYPE, CType(_oSelectedObjects.Current, Tekla.Structures.Model.Part).CastUnitType)
-                If Not (_bPart_IsBeam AndAlso _bBeam_BeamType AndAlso _bPart_CastUnitType) Then Continue While
+                Dim _bPart_IsBeam As Boolean = Object.Equals(CLASS_REBAR_COLUMN_CIRCULAR.FULLNAME_CLASS, _oSelectedObjects.Current.GetType.FullName)
+                Dim _bBeam_BeamType As Boolean = _bPart_IsBeam AndAlso Object.Equals(CLASS_REBAR_COLUMN_CIRCULAR.BEAM_TYPE_ENUM, CType(_oSelectedObjects.Current, Tekla.Structures.Model.Beam).Type)
+                Dim _bPart_CastUnitType As Boolean = _bBeam_BeamType AndAlso Object.Equals(CLASS_REBAR_COLUMN_CIRCULAR.CASTUNIT_TYPE, CType(_oSelectedObjects.Current, Tekla.Structures.Model.Part).CastUnitType)
+                If Not _bPart_CastUnitType Then Continue While
 
                 'SELECCION EN EL BUCLE DE LA PIEZA DE ESTUDIO
                 Dim _oPartTekla As Tekla.Structures.Model.Beam = _oSelectedObjects.Current

@@ -25,8 +25,8 @@ Namespace TESTERS
             Dim oTeklaModelObjectEnumerator As ModelObjectEnumerator = (New UI.ModelObjectSelector()).GetSelectedObjects()
             Dim oOnlyOnePart As Boolean = (MAXELEMENTS.Equals(oTeklaModelObjectEnumerator.GetSize()))
             Dim oIsBeam As Boolean = (oTeklaModelObjectEnumerator.Current IsNot Nothing AndAlso FULLNAME_CLASS = oTeklaModelObjectEnumerator.Current.GetType().FullName)
-            Dim oIsColumn As Boolean = (oTeklaModelObjectEnumerator.Current IsNot Nothing AndAlso BEAM_TYPE_ENUM.Equals(CType(oTeklaModelObjectEnumerator.Current, Beam).Type))
-            Dim oIsCastInPlace As Boolean = (oTeklaModelObjectEnumerator.Current IsNot Nothing AndAlso CASTUNIT_TYPE.Equals(CType(oTeklaModelObjectEnumerator.Current, Beam).CastUnitType))
+            Dim oIsColumn As Boolean = (oIsBeam AndAlso BEAM_TYPE_ENUM.Equals(CType(oTeklaModelObjectEnumerator.Current, Beam).Type))
+            Dim oIsCastInPlace As Boolean = (oIsBeam AndAlso CASTUNIT_TYPE.Equals(CType(oTeklaModelObjectEnumerator.Current, Beam).CastUnitType))
             Do While (oTeklaModelObjectEnumerator.MoveNext())
                 ' Every selected object must be a Beam. Any other selected type makes CType throw
                 ' InvalidCastException, which ends the loop. Components already committed for
