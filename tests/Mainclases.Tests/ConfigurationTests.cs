@@ -64,6 +64,9 @@ namespace Mainclases.Tests
             Assert.Equal(150, Units.ConvertShowUnits(0, 1.5));
             Assert.Equal(1.5, Units.ConvertInternalUnits(0, 150), 9);
             Assert.Equal(20000, Units.ConvertShowUnits(1, 2));
+            u.Items[3].UForce = Units.UForce.KN;
+            Assert.Equal(9.964, Units.ConvertShowUnits(3, 1));
+            Assert.Equal(1, Units.ConvertInternalUnits(3, 9.9640164472819), 9);
             Assert.Equal(7, u.ConvertShowUnits("NoSuchUnit", 7));
             Assert.Equal(7, u.ConvertInternalUnits("NoSuchUnit", 7));
         }

@@ -227,8 +227,8 @@ namespace Main_clases
             {
                 // Internal force is tons; Pow with dim raises the factor for force powers, but
                 // callers pass 1 except in the F case.
-                case UForce.N: return System.Math.Pow(1.0 / 9964.0164472819, dim) * val;
-                case UForce.KN: return System.Math.Pow(1.0 / 9.9640164472819, dim) * val;
+                case UForce.N: return System.Math.Pow(9964.0164472819, dim) * val;
+                case UForce.KN: return System.Math.Pow(9.9640164472819, dim) * val;
                 case UForce.T: return val;
                 default: return val;
             }
@@ -301,10 +301,10 @@ namespace Main_clases
         {
             switch (uForce)
             {
-                // Display to internal must multiply by the same factor the display side divides
+                // Display to internal must divide by the same factor the display side multiplies
                 // by, or the round trip drifts.
-                case UForce.N: return System.Math.Pow(9964.0164472819, dim) * val;
-                case UForce.KN: return System.Math.Pow(9.9640164472819, dim) * val;
+                case UForce.N: return System.Math.Pow(1.0 / 9964.0164472819, dim) * val;
+                case UForce.KN: return System.Math.Pow(1.0 / 9.9640164472819, dim) * val;
                 case UForce.T: return val;
                 default: return val;
             }
