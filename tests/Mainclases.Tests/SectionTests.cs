@@ -30,7 +30,9 @@ namespace Mainclases.Tests
             Assert.Equal(hooks + 3, r.Hook_Angle.Count);
 
             int t = r.Tie_ind.Count - 1, h = r.Hook_ind.Count - 1;
+            double dir3 = r.Tie_area_Dir3;
             r.Change_Tie_rebar(t, 3);
+            Assert.Equal(dir3 + 2 * (Detailing.configuration.rebars[3].Area - Detailing.configuration.rebars[2].Area), r.Tie_area_Dir3, 9);
             r.Change_Hook_rebar(h, 3);
             r.Change_Hook_angle(h, 135, 90);
             Assert.Equal(3, d.rebars_Pieces.tie_Rebar_Rectangulars[r.Tie_ind[t]].Rebar_ind);
@@ -82,6 +84,13 @@ namespace Mainclases.Tests
             Frame_Section_circular c = new Frame_Section_circular("D50", 0.50, 0.04, 1);
             c.Set_Circ_Rebar("16", 6, "10");
             Assert.Equal(6, c.Circ_Rebar.Barpos.Count);
+            // A bar change keeps the constructor's length rule and moves the tie's two legs a side.
+            Tie_Rebar_circular tie = Detailing.Data_Static.rebars_Pieces.Tie_Rebar_circular[c.Circ_Rebar.Tie_ind[0]];
+            double length = tie.Long;
+            c.Circ_Rebar.Change_Tie_rebar(0, tie.Rebar_ind);
+            Assert.Equal(length, tie.Long, 9);
+            c.Circ_Rebar.Change_Tie_rebar(0, 3);
+            Assert.Equal(2 * Detailing.configuration.rebars[3].Area, c.Circ_Rebar.Tie_area_Dir2, 9);
         }
 
         [Fact]

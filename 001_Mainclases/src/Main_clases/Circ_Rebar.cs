@@ -352,6 +352,10 @@ namespace Main_clases
             Tie_Rebar_circular _newbarClone_ = Detailing.Data_Static.rebars_Pieces.Tie_Rebar_circular[caturepivot];
             int referncePivotNewList = Ties_Unique.IndexOf(_newbarClone_);
             Tie_volum -= Ties_Unique[referncePivotNewList].Vol;
+            // The tie gives two legs in each direction, as counted in the constructor.
+            double areaChange = Detailing.configuration.rebars[rebarIndex].Area - Detailing.configuration.rebars[_newbarClone_.Rebar_ind].Area;
+            Tie_area_Dir3 += 2 * areaChange;
+            Tie_area_Dir2 += 2 * areaChange;
             if (Ties_Unique_repeated[referncePivotNewList] == 1)
             {
                 Ties_Unique[referncePivotNewList].Change_Rebar_ind(rebarIndex);

@@ -1216,6 +1216,10 @@ namespace Main_clases
             int indexTieUniqu = Ties_Unique.IndexOf(tieRebar);
 
             Tie_volum -= Ties_Unique[indexTieUniqu].Vol;
+            // Each tie gives two legs per direction, as Delete_Tie counts them.
+            double areaChange = configuration.rebars[rebarIndex].Area - configuration.rebars[tieRebar.Rebar_ind].Area;
+            Tie_area_Dir3 += 2 * areaChange;
+            Tie_area_Dir2 += 2 * areaChange;
 
             if(Ties_Unique_repeated[indexTieUniqu] == 1)
             {

@@ -33,9 +33,7 @@ namespace Main_clases
             Rebar_ind = ind;
             H_e = configuration.rebars[Rebar_ind].SE_T;
             Diameter = Math.Round(Diameter + configuration.rebars[Rebar_ind].Diam, round);
-            // This length adds (Bd_T + Diam/2) * PI, while the constructor adds (Bd_T + Diam) * PI
-            // / 2, so a tie can get a different Long after a bar change even to the same index.
-            Long = Diameter * Math.PI + H_e * 2 + (configuration.rebars[Rebar_ind].Bd_T + configuration.rebars[Rebar_ind].Diam / 2) * Math.PI;
+            Long = Diameter * Math.PI + H_e * 2 + (configuration.rebars[Rebar_ind].Bd_T + configuration.rebars[Rebar_ind].Diam) * Math.PI / 2;
             Vol = Long * configuration.rebars[Rebar_ind].Area;
         }
         /// <summary>
