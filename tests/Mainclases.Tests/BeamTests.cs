@@ -51,6 +51,16 @@ namespace Mainclases.Tests
         }
 
         [Fact]
+        public void FrameMissingFromTheModelIsKeptAsAnError()
+        {
+            Data d = SampleModel.Build();
+            beamelevation e = d.Storys[0].beamsconcreteelements.beam[0];
+            e.unique[1] = "NoSuchFrame";
+            Structural_Beam b = new Structural_Beam(e);
+            Assert.Contains(b.errores, m => m.EndsWith("(" + e.unique[0] + " - NoSuchFrame)"));
+        }
+
+        [Fact]
         public void BarMovedPastTheLastSupportIsPlacedAgainstIt()
         {
             Data d = SampleModel.Build();

@@ -584,8 +584,8 @@ namespace Main_clases
             int indsecc = 1;
             Tie_distribution td = new Tie_distribution(false);
             string ShowID = "";
-            // Any exception ends the loop. Construction then still closes the section lists and
-            // places bars, using whatever was collected so far.
+            // Any exception ends the loop and is kept in errores. Construction then still closes
+            // the section lists and places bars, using whatever was collected so far.
             try
             {
                 for (int i = 0; i < b.unique.Count; i++)
@@ -737,13 +737,14 @@ namespace Main_clases
                 {
                     if (x == b.unique.Count - 1)
                     {
-                        y = y + b.unique[x] + " - ";
+                        y = y + b.unique[x] + ")";
                     }
                     else
                     {
-                        y = y + b.unique[x] + ")";
+                        y = y + b.unique[x] + " - ";
                     }
                 }
+                errores.Add(y);
             }
 
             // Closes the last section. Section_pos2 is padded so it has as many entries as
