@@ -65,8 +65,12 @@ Public Class RuleTests
     <Fact>
     Public Sub SelectionFiltersKeepOnlyTheAskedOrientation()
         EditAnalysis(Sub(m) m("Selection") = JArray.FromObject({New With {.Type = 2, .Name = "D1"}, New With {.Type = 5, .Name = "F1"},
-                                                                  New With {.Type = 5, .Name = "W1"}, New With {.Type = 1, .Name = "1"}, New With {.Type = 1, .Name = "D1"}}))
-        Dim r As New cRead_ETABSV17(Linked())
+                                                                  New With {.Type = 5, .Name = "W1"}, New With {.Type = 1, .Name = "1"}, New With {.Type = 1, .Name = "D1"},
+                                                                  New With {.Type = 1, .Name = "F1"}}))
+        Dim model = Linked()
+        Assert.Equal({"D1"}, New OBRAVEL.MILEZA.BIMLINK.INFO.sDB_Frames().To_Frames_Type_braces(model).elementsname)
+        Assert.Equal({"F1"}, New OBRAVEL.MILEZA.BIMLINK.INFO.sDB_Areas().To_Areas_Type_Floors(model).elementsname)
+        Dim r As New cRead_ETABSV17(model)
         Assert.Equal({"D1"}, r.Get_SDB_Model_Braces_From_Selector().elementsname)
         Assert.Empty(r.Get_SDB_Model_Colmns_From_Selector().elementsname)
         Assert.Empty(r.Get_SDB_Model__Beams_From_Selector().elementsname)

@@ -71,12 +71,13 @@ Namespace INFO
 
             For iNAMES As Integer = 0 To _getareas_filter_by_frametype.numberofnames - 1 Step 1
                 _getareas_filter_by_frametype.areaTypeCollection = ETABSv17.eAreaDesignOrientation.Other
+                If _getareas_filter_by_frametype.elementstype(iNAMES) <> eZENLELIXObjectsType.Area Then Continue For
                 ' The result's areaTypeCollection is scratch space here. After the loop it holds
                 ' the orientation read last, not the filter value.
                 ret = csimodel.AreaObj.GetDesignOrientation(
                     _getareas_filter_by_frametype.elementsname(iNAMES),
                     _getareas_filter_by_frametype.areaTypeCollection)
-                If Equals(_getareas_filter_by_frametype.areaTypeCollection, areaTypeCollection) Then
+                If ret = 0 AndAlso Equals(_getareas_filter_by_frametype.areaTypeCollection, areaTypeCollection) Then
                     _COL_OUT_STR.Add(_getareas_filter_by_frametype.elementsname(iNAMES))
                     _COL_OUT_INT.Add(_getareas_filter_by_frametype.areaTypeCollection)
                 End If
@@ -116,10 +117,11 @@ Namespace INFO
 
             For iNAMES As Integer = 0 To _getareas_filter_by_frametype.numberofnames - 1 Step 1
                 _getareas_filter_by_frametype.areaTypeCollection = ETABSv17.eAreaDesignOrientation.Other
+                If _getareas_filter_by_frametype.elementstype(iNAMES) <> eZENLELIXObjectsType.Area Then Continue For
                 ret = csimodel.AreaObj.GetDesignOrientation(
                     _getareas_filter_by_frametype.elementsname(iNAMES),
                     _getareas_filter_by_frametype.areaTypeCollection)
-                If Equals(_getareas_filter_by_frametype.areaTypeCollection, areaTypeCollection) Then
+                If ret = 0 AndAlso Equals(_getareas_filter_by_frametype.areaTypeCollection, areaTypeCollection) Then
                     _COL_OUT_STR.Add(_getareas_filter_by_frametype.elementsname(iNAMES))
                     _COL_OUT_INT.Add(_getareas_filter_by_frametype.areaTypeCollection)
                 End If

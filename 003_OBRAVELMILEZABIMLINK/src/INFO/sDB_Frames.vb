@@ -50,15 +50,16 @@ Public Structure sDB_Frames
         Dim lelementsname As New List(Of String)
         Dim ret As Integer = -1
         ' GetSelected lists every selected object, not only frames, so the names are filtered by
-        ' orientation below.
+        ' object type and orientation below.
         ret = csimodel.SelectObj.GetSelected(sFrame.numberofnames, sFrame.elementstype, sFrame.elementsname)
         Dim j As eFrameDesignOrientation
         For actualind = 0 To sFrame.numberofnames - 1
             sFrame.frameTypeCollection = eFrameDesignOrientation.Other
+            If sFrame.elementstype(actualind) <> eZENLELIXObjectsType.Frame Then Continue For
             ' Each call overwrites sFrame.frameTypeCollection with that member's orientation,
             ' which is then compared against this instance's filter value set above.
             ret = csimodel.FrameObj.GetDesignOrientation(sFrame.elementsname(actualind), sFrame.frameTypeCollection)
-            If Equals(sFrame.frameTypeCollection, frameTypeCollection) Then
+            If ret = 0 AndAlso Equals(sFrame.frameTypeCollection, frameTypeCollection) Then
                 lelementsname.Add(sFrame.elementsname(actualind))
                 ' After filtering, elementstype holds orientation codes rather than the object
                 ' types GetSelected returned.
@@ -87,8 +88,9 @@ Public Structure sDB_Frames
         Dim j As eFrameDesignOrientation
         For actualind = 0 To sFrame.numberofnames - 1
             sFrame.frameTypeCollection = eFrameDesignOrientation.Other
+            If sFrame.elementstype(actualind) <> eZENLELIXObjectsType.Frame Then Continue For
             ret = csimodel.FrameObj.GetDesignOrientation(sFrame.elementsname(actualind), sFrame.frameTypeCollection)
-            If Equals(sFrame.frameTypeCollection, frameTypeCollection) Then
+            If ret = 0 AndAlso Equals(sFrame.frameTypeCollection, frameTypeCollection) Then
                 lelementsname.Add(sFrame.elementsname(actualind))
                 lElementstype.Add(sFrame.frameTypeCollection)
             End If
@@ -113,8 +115,9 @@ Public Structure sDB_Frames
         Dim j As eFrameDesignOrientation
         For actualind = 0 To sFrame.numberofnames - 1
             sFrame.frameTypeCollection = eFrameDesignOrientation.Other
+            If sFrame.elementstype(actualind) <> eZENLELIXObjectsType.Frame Then Continue For
             ret = csimodel.FrameObj.GetDesignOrientation(sFrame.elementsname(actualind), sFrame.frameTypeCollection)
-            If Equals(sFrame.frameTypeCollection, frameTypeCollection) Then
+            If ret = 0 AndAlso Equals(sFrame.frameTypeCollection, frameTypeCollection) Then
                 lelementsname.Add(sFrame.elementsname(actualind))
                 lElementstype.Add(sFrame.frameTypeCollection)
             End If
