@@ -19,11 +19,11 @@ Namespace WRITERS
          dic_Materials_Type.Add("Steel", Catalogs.MaterialItem.MaterialItemTypeEnum.STEEL)
          dic_Materials_Type.Add("Timber", Catalogs.MaterialItem.MaterialItemTypeEnum.TIMBER)
          dic_Materials_Type.Add("Masonry", Catalogs.MaterialItem.MaterialItemTypeEnum.MASONRY)
-         dic_Materials_Type.Add("Tendon", Catalogs.MaterialItem.MaterialItemTypeEnum.MASONRY)
-         dic_Materials_Type.Add("Rebar", Catalogs.MaterialItem.MaterialItemTypeEnum.MASONRY)
-         dic_Materials_Type.Add("NoDesign", Catalogs.MaterialItem.MaterialItemTypeEnum.MASONRY)
-         dic_Materials_Type.Add("ColdFormed", Catalogs.MaterialItem.MaterialItemTypeEnum.MASONRY)
-         dic_Materials_Type.Add("Aluminum", Catalogs.MaterialItem.MaterialItemTypeEnum.MASONRY)
+         dic_Materials_Type.Add("Tendon", Catalogs.MaterialItem.MaterialItemTypeEnum.REBAR)
+         dic_Materials_Type.Add("Rebar", Catalogs.MaterialItem.MaterialItemTypeEnum.REBAR)
+         dic_Materials_Type.Add("NoDesign", Catalogs.MaterialItem.MaterialItemTypeEnum.STEELCOLDFORMED)
+         dic_Materials_Type.Add("ColdFormed", Catalogs.MaterialItem.MaterialItemTypeEnum.STEELCOLDFORMED)
+         dic_Materials_Type.Add("Aluminum", Catalogs.MaterialItem.MaterialItemTypeEnum.Aluminum)
 
       End Sub
 
