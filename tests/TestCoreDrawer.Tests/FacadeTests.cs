@@ -99,6 +99,12 @@ namespace TestCoreDrawer.Tests
             Assert.Equal(Math.PI * 75, ring.Area, 0);
             Assert.Equal(10, outer.Radius, 6);
             Assert.Equal(5, inner.Radius, 6);
+
+            // A shape with no holes is hatched whole.
+            var disc = ms.AddCircle(Pt(30, 0), 4);
+            var solid = new AcadHatchClass(new List<string>(), new List<string> { disc.Handle }, HatchPatternType.HatchPatternTypePredefined, "ANSI31", false);
+            Assert.Equal(Math.PI * 16, solid.Area, 0);
+            Assert.Equal(4, disc.Radius, 6);
         }
     }
 }

@@ -173,13 +173,14 @@ namespace TestCoreDrawer.AutoCAD.Classes
                 outerObj.ScaleEntities(basePoint, scale);
                 innerObj.ScaleEntities(basePoint, scale);
 
-                if (!(innerObj.IsEmpty || outerObj.IsEmpty))
+                if (!outerObj.IsEmpty)
                 {
-                    // The hatch is built only when both inner and outer boundaries have entities;
-                    // if either list is empty nothing is created and no error is shown.
+                    // The hatch is built when the outer boundary has entities; the inner loop is
+                    // added only when there are holes. With no outer boundary nothing is created
+                    // and no error is shown.
                     AcadHatchClass hatchObj = acadLink.Application.ActiveDocument.ModelSpace.AddHatch(patternType.GetHashCode(), patternName, false, "");
                     hatchObj.AppendOuterLoop(outerObj.Entities);
-                    hatchObj.AppendInnerLoop(innerObj.Entities);
+                    if (!innerObj.IsEmpty) hatchObj.AppendInnerLoop(innerObj.Entities);
                     // Evaluate must follow both loop appends so the fill is computed from the
                     // complete boundary set.
                     hatchObj.Evaluate();
@@ -187,11 +188,11 @@ namespace TestCoreDrawer.AutoCAD.Classes
                     hatchObj.PatternAngle = patternAngle;
                     hatchObj.ScaleEntity(pt, 1 / scale);
                     acadLinkBase = hatchObj.acadLinkBase;
-                    outerObj.ScaleEntities(basePoint, 1 / scale);
-                    innerObj.ScaleEntities(basePoint, 1 / scale);
 
                     hatchObj.Update();
                 }
+                outerObj.ScaleEntities(basePoint, 1 / scale);
+                innerObj.ScaleEntities(basePoint, 1 / scale);
             }
             catch (System.Exception ex)
             {
