@@ -152,6 +152,8 @@ namespace TestCoreDrawer.Tests
             var direct = new AcadIPrecast("PRECAST", "IPrecast", new PointF(0, 50));
 
             Assert.False(viewer.Visible);
+            // The imported drawing leaves its blocks, not a reference to itself.
+            Assert.DoesNotContain(((CadProgram.Block)Drawing.Doc.ModelSpace).OfType<CadProgram.BlockReference>(), r => (string)r.Name == "PRECAST");
             Assert.Equal(new PointF(100, 0), viewer.InsertionPoint);
             Assert.Equal(2, viewer.Templates.Count);
             Assert.All(viewer.Templates.Values, t => Assert.IsType<AcadIPrecast>(t));

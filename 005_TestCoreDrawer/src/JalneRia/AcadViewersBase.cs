@@ -182,11 +182,12 @@ namespace TestCoreDrawer.JalneRia
             {
                 double[] insPoint = new double[3];
                 // Inserting the drawing file loads its block definitions, but only when no block
-                // of that name exists yet.
+                // of that name exists yet; the reference itself is then deleted.
                 if (!Application.ActiveDocument.Blocks.ExistElement(blockFilename))
                 {
                     AcadBlockReferenceClass tempBlockRef = Application.ActiveDocument.ModelSpace.
                                 InsertBlock(insPoint, externalBlockPath, 1, 1, 1, 0);
+                    tempBlockRef.Delete();
                 }
             }
         }
