@@ -43,9 +43,9 @@ Public Class BimWriteJobTests
     Public Sub J17a_CatalogueMaterial()
         Assert.True(New cDetailingTekla().WriteNewMaterial("C30", 2400, eMatTypeString.Concrete))
         Assert.True(New cDetailingTekla().WriteNewMaterial("A6061", 2700, eMatTypeString.Aluminum))
-        Dim m = Bim()("Materials")(0)
+        Dim materials = Bim()("Materials"), m = materials(0)
         Assert.Equal({"C30", "CONCRETE", "2400", "2400"}, {"MaterialName", "Type", "ProfileDensity", "PlateDensity"}.Select(Function(k) CStr(m(k))))
-        Assert.Equal("Aluminum", CStr(Bim()("Materials")(1)("Type")))
+        Assert.Equal("Aluminum", CStr(materials(1)("Type")))
     End Sub
 
     <Fact>

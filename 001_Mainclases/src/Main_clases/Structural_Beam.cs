@@ -584,8 +584,9 @@ namespace Main_clases
             int indsecc = 1;
             Tie_distribution td = new Tie_distribution(false);
             string ShowID = "";
-            // Any exception ends the loop and is kept in errores. Construction then still closes
-            // the section lists and places bars, using whatever was collected so far.
+            // Any exception ends the loop, and errores gets a message naming the elevation's frames.
+            // Construction then still closes the section lists and places bars, using whatever
+            // was collected so far.
             try
             {
                 for (int i = 0; i < b.unique.Count; i++)
