@@ -111,9 +111,9 @@ Public Class AnalysisJobTests
         EditAnalysis(Sub(m) m("FrameSections")(1)("RebarType") = 2)
         Dim w As New ModelEtabsWriter(Linked())
         Assert.Equal(0, w.SetRebarBeam(New cWrite_Etabs.sInfo_RebarBeam With {.Name = "V30X60", .MatPropLong = "A630", .MatPropConfine = "A630",
-            .CoverTop = 5, .CoverBot = 6, .TopLeftArea = 1.1, .TopRightArea = 2.2, .BotLeftArea = 3.3, .BotRightArea = 4.4}))
+            .CoverTop = 0.05, .CoverBot = 0.06, .TopLeftArea = 1.1, .TopRightArea = 2.2, .BotLeftArea = 3.3, .BotRightArea = 4.4}))
         Dim beam = Section("V30X60")("Beam")
-        Assert.Equal({5.0, 6.0, 1.1, 2.2, 3.3, 4.4}, {"CoverTop", "CoverBot", "TopLeftArea", "TopRightArea", "BotLeftArea", "BotRightArea"}.Select(Function(k) CDbl(beam(k))))
+        Assert.Equal({0.05, 0.06, 1.1, 2.2, 3.3, 4.4}, {"CoverTop", "CoverBot", "TopLeftArea", "TopRightArea", "BotLeftArea", "BotRightArea"}.Select(Function(k) CDbl(beam(k))))
     End Sub
 
     <Fact>

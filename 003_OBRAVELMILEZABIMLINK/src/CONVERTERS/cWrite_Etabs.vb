@@ -192,8 +192,8 @@ Namespace CONVERTERS
             Property Name As String
             Property MatPropLong As String
             Property MatPropConfine As String
-            Property CoverBot As Integer
-            Property CoverTop As Integer
+            Property CoverBot As Double
+            Property CoverTop As Double
             Property TopLeftArea As Double
             Property TopRightArea As Double
             Property BotLeftArea As Double
