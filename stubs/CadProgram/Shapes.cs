@@ -164,11 +164,11 @@ namespace CadProgram
         public object Elevation { get; set; } = 0.0;
         public object Origin { get; set; } = new double[3];
         public object InsertionPoint => Origin;
-        public object BackgroundColor { get; set; } = new AcCmColor();
+        public AcCmColor BackgroundColor { get; set; } = new AcCmColor();
         public object GradientAngle { get; set; } = 0.0;
         public object GradientCentered { get; set; } = false;
-        public object GradientColor1 { get; set; } = new AcCmColor();
-        public object GradientColor2 { get; set; } = new AcCmColor();
+        public AcCmColor GradientColor1 { get; set; } = new AcCmColor();
+        public AcCmColor GradientColor2 { get; set; } = new AcCmColor();
         public object GradientName { get; set; } = "";
         public int NumberOfLoops => Loops.Count;
 

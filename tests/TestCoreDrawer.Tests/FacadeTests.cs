@@ -105,6 +105,11 @@ namespace TestCoreDrawer.Tests
             var solid = new AcadHatchClass(new List<string>(), new List<string> { disc.Handle }, HatchPatternType.HatchPatternTypePredefined, "ANSI31", false);
             Assert.Equal(Math.PI * 16, solid.Area, 0);
             Assert.Equal(4, disc.Radius, 6);
+
+            // A hatch's colours are read and set through the colour wrapper.
+            solid.BackgroundColor.SetRGB(10, 20, 30);
+            solid.GradientColor1 = solid.BackgroundColor;
+            Assert.Equal(20, solid.GradientColor1.Green);
         }
     }
 }

@@ -8,7 +8,7 @@ namespace TestCoreDrawer.AutoCAD.Classes
     /// </summary>
     public class AcadAcCmColorClass
     {
-        private object acadLinkBase;
+        internal object acadLinkBase;
 
         /// <summary>
         /// This constructor leaves the wrapped object null, so every forwarded member throws until

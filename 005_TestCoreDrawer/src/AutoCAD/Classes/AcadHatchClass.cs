@@ -44,8 +44,8 @@ namespace TestCoreDrawer.AutoCAD.Classes
 
         public virtual AcadAcCmColorClass BackgroundColor
         {
-            get { return acadLinkBase.BackgroundColor; }
-            set { acadLinkBase.BackgroundColor = value; }
+            get { return new AcadAcCmColorClass(acadLinkBase.BackgroundColor); }
+            set { acadLinkBase.BackgroundColor = (dynamic)value.acadLinkBase; }
         }
 
         public virtual double Elevation
@@ -68,14 +68,14 @@ namespace TestCoreDrawer.AutoCAD.Classes
 
         public virtual AcadAcCmColorClass GradientColor1
         {
-            get { return acadLinkBase.GradientColor1; }
-            set { acadLinkBase.GradientColor1 = value; }
+            get { return new AcadAcCmColorClass(acadLinkBase.GradientColor1); }
+            set { acadLinkBase.GradientColor1 = (dynamic)value.acadLinkBase; }
         }
 
         public virtual AcadAcCmColorClass GradientColor2
         {
-            get { return acadLinkBase.GradientColor2; }
-            set { acadLinkBase.GradientColor2 = value; }
+            get { return new AcadAcCmColorClass(acadLinkBase.GradientColor2); }
+            set { acadLinkBase.GradientColor2 = (dynamic)value.acadLinkBase; }
         }
 
         public virtual string GradientName
